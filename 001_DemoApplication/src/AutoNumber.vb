@@ -1,0 +1,37 @@
+Imports System
+Imports System.Data
+Imports System.Data.SqlClient
+
+
+''' <summary>
+''' Numbering table. GetLastNumberAtAutoNumberTable reads the row with the matching
+''' AutoNumberCode and uses its LastNo, StartText and EndText. This class only stamps times.
+''' </summary>
+Public Class AutoNumber
+    Inherits myGrid.Tables.RootTable
+
+
+    Public Overrides Sub Column_Changing(ByVal sender As Object, ByVal e As System.Data.DataColumnChangeEventArgs)
+
+    End Sub
+
+
+    Public Overrides Sub Pre_OnDelete(ByVal ParamDataRow As System.Data.DataRow)
+
+    End Sub
+
+
+    Public Overrides Sub Pre_OnInsert(ByVal ParamDataRow As System.Data.DataRow)
+
+        
+        ParamDataRow.Item("LastUpdateStamp") = Date.Now
+    End Sub
+
+    
+    Public Overrides Sub Pre_OnUpdate(ByVal ParamDataRow As System.Data.DataRow)
+
+        
+        ParamDataRow.Item("LastUpdateStamp") = Date.Now
+    End Sub
+
+End Class

@@ -1,0 +1,35 @@
+Module PublicModule
+    ''' <summary>
+    ''' Returns the ParamFindWhat column of the first SecurityRole row for the control. With no row
+    ''' it returns "" for PasswordChar and False for anything else.
+    ''' </summary>
+    Public Function GetSecurityRole(ByVal ParamControlName As String, ByVal ParamFindWhat As String) As Object
+        Try
+
+            Dim myGridSecurityRole As New SecurityRole()
+
+            myGridSecurityRole.SetFilter("FIX", "ControlName", ParamControlName)
+            myGridSecurityRole.FindFirst(1) 'Second Parameter RowCount must be ONE
+            If ParamFindWhat.ToUpper = "PASSWORDCHAR" Then
+                If myGridSecurityRole.myGrid_DataTable.Rows.Count > 0 Then
+                    Return myGridSecurityRole.myGrid_DataTable.Rows(0).Item(ParamFindWhat)
+                Else
+                    Return ""
+                End If
+            Else
+                If myGridSecurityRole.myGrid_DataTable.Rows.Count > 0 Then
+                    Return myGridSecurityRole.myGrid_DataTable.Rows(0).Item(ParamFindWhat)
+                Else
+                    Return False
+                End If
+            End If
+
+        Catch ex As Exception
+
+            MessageBox.Show(ex.Message)
+
+        End Try
+
+    End Function
+
+End Module
