@@ -1,11 +1,11 @@
 Imports System
-Imports System.Data.OleDb
+Imports System.Data.Odbc
 Module Module1
 
     Sub Main()
         ' The connection is set on the shared module before any table object is created;
         ' Integrated Security=SSPI signs in as the Windows account running the program.
-        myGrid.Tables.GeneralModule.myGrid_DataConnection = New OleDbConnection("Provider=SQLOLEDB;Data Source=(local);Integrated Security=SSPI;Initial Catalog=myGrid Solution - Demo Application")
+        myGrid.Tables.GeneralModule.myGrid_DataConnection = New OdbcConnection("DSN=(local);Database=myGrid Solution - Demo Application")
         Dim objGetLastNumberAtAutoNumberTable As New GetLastNumberAtAutoNumberTable
         ' The code must match an AutoNumberCode row, or the run throws "Invalid AutoNumberCode".
         objGetLastNumberAtAutoNumberTable._In_Code = "OrderHead"

@@ -1,6 +1,6 @@
 Imports System
 Imports System.Data
-Imports System.Data.OleDb
+Imports System.Data.Odbc
 Imports System.Data.SqlClient
 Imports myGrid.Tables
 
@@ -8,7 +8,7 @@ Module Module1
     Sub Main()
         Try
             ' This connection is assigned before the Customer instance is created and queried.
-            myGrid.Tables.GeneralModule.myGrid_DataConnection = New OleDbConnection("Provider=SQLOLEDB;Data Source=(local);Integrated Security=SSPI;Initial Catalog=myGrid Solution - Demo Application")
+            myGrid.Tables.GeneralModule.myGrid_DataConnection = New OdbcConnection("DSN=(local);Database=myGrid Solution - Demo Application")
 
             Dim Customer As New Customer
             Dim Ctr As Integer = 0

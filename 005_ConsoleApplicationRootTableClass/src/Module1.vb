@@ -6,7 +6,7 @@ Module Module1
     ''' </summary>
     Sub Main()
         Try
-            myGrid.Tables.GeneralModule.myGrid_DataConnection = New System.Data.OleDb.OleDbConnection("Provider=SQLOLEDB;Data Source=(local);Integrated Security=SSPI;Initial Catalog=myGrid Solution - Demo Application")
+            myGrid.Tables.GeneralModule.myGrid_DataConnection = New System.Data.Odbc.OdbcConnection("DSN=(local);Database=myGrid Solution - Demo Application")
             Dim cust As New Customer
             Dim I As Integer
             Dim Value As String
