@@ -276,8 +276,10 @@ Namespace Tables
         ''' Replaces the rows with the first rowCount records in the reading order.
         ''' </summary>
         Public Function FindFirst(ByVal ParamRowCount As Integer) As Boolean
-            Dim rows As List(Of DataRow) = ReadRows(Nothing, Nothing, False, ParamRowCount)
+            CheckAccess()
+            ' Clear frees the records of detached rows too, so it comes before the read.
             myGrid_DataTable.Clear()
+            Dim rows As List(Of DataRow) = ReadRows(Nothing, Nothing, False, ParamRowCount)
             AddRows(rows, -1)
             Return rows.Count > 0
         End Function
@@ -286,8 +288,10 @@ Namespace Tables
         ''' Replaces the rows with the last rowCount records, kept in the reading order.
         ''' </summary>
         Public Function FindLast(ByVal ParamRowCount As Integer) As Boolean
-            Dim rows As List(Of DataRow) = ReadRows(Nothing, Nothing, True, ParamRowCount)
+            CheckAccess()
+            ' Clear frees the records of detached rows too, so it comes before the read.
             myGrid_DataTable.Clear()
+            Dim rows As List(Of DataRow) = ReadRows(Nothing, Nothing, True, ParamRowCount)
             AddRows(rows, 0)
             Return rows.Count > 0
         End Function

@@ -1,0 +1,141 @@
+-- myGrid Solution - Demo Application: tables, stored procedures and seed row (MariaDB; load into any database).
+
+CREATE TABLE AutoNumber (
+  PK_AutoNumber INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
+  AutoNumberCode VARCHAR(30) NOT NULL DEFAULT '',
+  Description VARCHAR(100) NOT NULL DEFAULT '',
+  LastNo INT NOT NULL DEFAULT 0,
+  StartText VARCHAR(20) NOT NULL DEFAULT '',
+  EndText VARCHAR(20) NOT NULL DEFAULT '',
+  LastUpdateStamp DATETIME NULL DEFAULT NULL ON UPDATE CURRENT_TIMESTAMP,
+  UNIQUE KEY UQ_AutoNumberCode (AutoNumberCode)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8mb4;
+
+CREATE TABLE Currency (
+  PK_Currency INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
+  CurrencyCode VARCHAR(30) NOT NULL DEFAULT '',
+  CurrencyName VARCHAR(100) NOT NULL DEFAULT '',
+  LastUpdateStamp DATETIME NULL,
+  UNIQUE KEY UQ_CurrencyCode (CurrencyCode)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8mb4;
+
+CREATE TABLE Customer (
+  PK_Customer INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
+  CustomerCode VARCHAR(30) NOT NULL DEFAULT '',
+  CompanyName VARCHAR(100) NOT NULL DEFAULT '',
+  Address1 VARCHAR(100) NOT NULL DEFAULT '',
+  Address2 VARCHAR(100) NOT NULL DEFAULT '',
+  City VARCHAR(50) NOT NULL DEFAULT '',
+  Region VARCHAR(50) NOT NULL DEFAULT '',
+  PostalCode VARCHAR(20) NOT NULL DEFAULT '',
+  Country VARCHAR(50) NOT NULL DEFAULT '',
+  Phone VARCHAR(30) NOT NULL DEFAULT '',
+  Fax VARCHAR(30) NOT NULL DEFAULT '',
+  Email VARCHAR(100) NOT NULL DEFAULT '',
+  ShipName VARCHAR(100) NOT NULL DEFAULT '',
+  ShipAddress1 VARCHAR(100) NOT NULL DEFAULT '',
+  ShipAddress2 VARCHAR(100) NOT NULL DEFAULT '',
+  ShipCity VARCHAR(50) NOT NULL DEFAULT '',
+  ShipRegion VARCHAR(50) NOT NULL DEFAULT '',
+  ShipPostalCode VARCHAR(20) NOT NULL DEFAULT '',
+  ShipCountry VARCHAR(50) NOT NULL DEFAULT '',
+  ShipPhone VARCHAR(30) NOT NULL DEFAULT '',
+  ShipFax VARCHAR(30) NOT NULL DEFAULT '',
+  SalesPersonCode VARCHAR(30) NOT NULL DEFAULT '',
+  SalesPersonName VARCHAR(100) NOT NULL DEFAULT '',
+  CurrencyCode VARCHAR(30) NOT NULL DEFAULT '',
+  CurrencyName VARCHAR(100) NOT NULL DEFAULT '',
+  LastUpdateStamp DATETIME NULL,
+  UNIQUE KEY UQ_CustomerCode (CustomerCode)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8mb4;
+
+CREATE TABLE OrderHeader (
+  PK_OrderHeader INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
+  OrderCode VARCHAR(30) NOT NULL DEFAULT '',
+  CustomerCode VARCHAR(30) NOT NULL DEFAULT '',
+  CompanyName VARCHAR(100) NOT NULL DEFAULT '',
+  Address1 VARCHAR(100) NOT NULL DEFAULT '',
+  Address2 VARCHAR(100) NOT NULL DEFAULT '',
+  City VARCHAR(50) NOT NULL DEFAULT '',
+  Region VARCHAR(50) NOT NULL DEFAULT '',
+  PostalCode VARCHAR(20) NOT NULL DEFAULT '',
+  Country VARCHAR(50) NOT NULL DEFAULT '',
+  Phone VARCHAR(30) NOT NULL DEFAULT '',
+  Fax VARCHAR(30) NOT NULL DEFAULT '',
+  Email VARCHAR(100) NOT NULL DEFAULT '',
+  ShipName VARCHAR(100) NOT NULL DEFAULT '',
+  ShipAddress1 VARCHAR(100) NOT NULL DEFAULT '',
+  ShipAddress2 VARCHAR(100) NOT NULL DEFAULT '',
+  ShipCity VARCHAR(50) NOT NULL DEFAULT '',
+  ShipRegion VARCHAR(50) NOT NULL DEFAULT '',
+  ShipPostalCode VARCHAR(20) NOT NULL DEFAULT '',
+  ShipCountry VARCHAR(50) NOT NULL DEFAULT '',
+  ShipPhone VARCHAR(30) NOT NULL DEFAULT '',
+  ShipFax VARCHAR(30) NOT NULL DEFAULT '',
+  SalesPersonCode VARCHAR(30) NOT NULL DEFAULT '',
+  SalesPersonName VARCHAR(100) NOT NULL DEFAULT '',
+  CurrencyCode VARCHAR(30) NOT NULL DEFAULT '',
+  CurrencyName VARCHAR(100) NOT NULL DEFAULT '',
+  ShipmentDate DATETIME NULL,
+  ShipmentTime DATETIME NULL,
+  ShipVia VARCHAR(50) NOT NULL DEFAULT '',
+  Closed BIT(1) NOT NULL DEFAULT 0,
+  LastUpdateStamp DATETIME NULL,
+  UNIQUE KEY UQ_OrderCode (OrderCode),
+  KEY IX_OrderHeader_CustomerCode (CustomerCode)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8mb4;
+
+CREATE TABLE OrderDetail (
+  PK_OrderDetail INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
+  OrderCode VARCHAR(30) NOT NULL DEFAULT '',
+  ProductCode VARCHAR(30) NOT NULL DEFAULT '',
+  ProductName VARCHAR(100) NOT NULL DEFAULT '',
+  Location VARCHAR(50) NOT NULL DEFAULT '',
+  Quantity INT NOT NULL DEFAULT 0,
+  UnitPrice DECIMAL(18,2) NOT NULL DEFAULT 0,
+  Discount DECIMAL(18,2) NOT NULL DEFAULT 0,
+  Approved BIT(1) NOT NULL DEFAULT 0,
+  KEY IX_OrderDetail_OrderCode (OrderCode),
+  KEY IX_OrderDetail_ProductCode (ProductCode)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8mb4;
+
+CREATE TABLE Product (
+  PK_Product INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
+  ProductCode VARCHAR(30) NOT NULL DEFAULT '',
+  ProductName VARCHAR(100) NOT NULL DEFAULT '',
+  LastUpdateStamp DATETIME NULL,
+  UNIQUE KEY UQ_ProductCode (ProductCode)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8mb4;
+
+CREATE TABLE SalesPerson (
+  PK_SalesPerson INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
+  SalesPersonCode VARCHAR(30) NOT NULL DEFAULT '',
+  SalesPersonName VARCHAR(100) NOT NULL DEFAULT '',
+  JobTitle VARCHAR(100) NOT NULL DEFAULT '',
+  Phone VARCHAR(30) NOT NULL DEFAULT '',
+  Fax VARCHAR(30) NOT NULL DEFAULT '',
+  Email VARCHAR(100) NOT NULL DEFAULT '',
+  LastUpdateStamp DATETIME NULL,
+  UNIQUE KEY UQ_SalesPersonCode (SalesPersonCode)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8mb4;
+
+CREATE TABLE SecurityRole (
+  PK_SecurityRole INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
+  ControlName VARCHAR(100) NOT NULL DEFAULT '',
+  NoAccess BIT(1) NOT NULL DEFAULT 0,
+  NoInsert BIT(1) NOT NULL DEFAULT 0,
+  NoUpdate BIT(1) NOT NULL DEFAULT 0,
+  NoDelete BIT(1) NOT NULL DEFAULT 0,
+  ReadOnly BIT(1) NOT NULL DEFAULT 0,
+  PasswordChar VARCHAR(1) NOT NULL DEFAULT '',
+  KEY IX_SecurityRole_ControlName (ControlName)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8mb4;
+
+CREATE PROCEDURE GetSPNoofSalesOrder(IN ParamCustomerCode VARCHAR(30))
+  SELECT COUNT(*) AS SPNoofSalesOrder FROM OrderHeader WHERE CustomerCode = ParamCustomerCode;
+
+CREATE PROCEDURE GetSPTotalUnitPrice(IN ParamOrderCode VARCHAR(30), IN ParamProductCode VARCHAR(30))
+  SELECT COALESCE(SUM(Quantity * UnitPrice * ((100 - Discount) / 100)), 0) AS SPTotalUnitPrice
+  FROM OrderDetail WHERE OrderCode = ParamOrderCode AND ProductCode = ParamProductCode;
+
+INSERT INTO AutoNumber (AutoNumberCode, Description, LastNo, StartText, EndText) VALUES ('OrderHead', 'Sales Order', 0, 'SO', '');
