@@ -18,6 +18,13 @@ Namespace Tables
         ' Column_Changing runs only while this is True, that is around a value the user enters.
         Public myGridFlagColumnChanging As Boolean
 
+        ' The relation in which this table is the child, else Nothing.
+        Public myGrid_DataRelation As DataRelation
+
+        ' The current row is the one the bound controls show: they bind through this context.
+        Public ReadOnly myGrid_BindingContext As New BindingContext
+
+        Private myAggregateFields As AggregateFields
         Private myKeyColumn As String
         Private myAutoIncrementColumns As New List(Of String)
         Private myFilters As New Dictionary(Of String, String())
@@ -33,6 +40,50 @@ Namespace Tables
             ReadSchema()
             AddHandler myGrid_DataTable.ColumnChanging, AddressOf DataTable_ColumnChanging
         End Sub
+
+        Public ReadOnly Property myGrid_CurrencyManager() As CurrencyManager
+            Get
+                Return CType(myGrid_BindingContext(myGrid_DataTable), CurrencyManager)
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' The row at the current position, or Nothing.
+        ''' </summary>
+        Public ReadOnly Property myGrid_CurrentRow() As DataRow
+            Get
+                Dim manager As CurrencyManager = myGrid_CurrencyManager
+                If manager.Position < 0 OrElse manager.Position >= manager.Count Then Return Nothing
+                Return CType(manager.Current, DataRowView).Row
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' The current row of the parent table in myGrid_DataRelation, else Nothing.
+        ''' </summary>
+        Public ReadOnly Property myGrid_ParentDataRow() As DataRow
+            Get
+                If myGrid_DataRelation Is Nothing Then Return Nothing
+                Return myGrid_DataRelation.myGrid_ParentTable.myGrid_CurrentRow
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' Setting it adds one column per aggregate field, filled on every read.
+        ''' </summary>
+        Public Property myGridAggregateFields() As AggregateFields
+            Get
+                Return myAggregateFields
+            End Get
+            Set(ByVal value As AggregateFields)
+                myAggregateFields = value
+                For Each field As AggregateFields.AggregateField In value.Fields
+                    If Not myGrid_DataTable.Columns.Contains(field.FieldName) Then
+                        myGrid_DataTable.Columns.Add(field.FieldName, Type.GetType(field.TypeName))
+                    End If
+                Next
+            End Set
+        End Property
 
 #Region " Hooks "
         Public Overridable Sub Column_Changing(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs)
@@ -149,6 +200,11 @@ Namespace Tables
             myFilters(ParamName) = New String() {ParamColumnName, ParamValue}
         End Sub
 
+        ' The relation's condition: always column = value.
+        Friend Sub SetRelationFilter(ByVal ParamColumnName As String, ByVal ParamValue As String)
+            myFilters("myGrid_DataRelation." & ParamColumnName) = New String() {ParamColumnName, ParamValue, "VALUE"}
+        End Sub
+
         Public Sub ResetFilter(ByVal ParamName As String)
             myFilters.Remove(ParamName)
         End Sub
@@ -167,10 +223,10 @@ Namespace Tables
         End Function
 
         ' The WHERE conditions of the filters, their values added to parameters.
-        Protected Overridable Function FilterConditions(ByVal parameters As List(Of Object)) As List(Of String)
+        Private Function FilterConditions(ByVal parameters As List(Of Object)) As List(Of String)
             Dim conditions As New List(Of String)
             For Each filter As String() In myFilters.Values
-                If IsCondition(filter(1)) Then
+                If filter.Length = 2 AndAlso IsCondition(filter(1)) Then
                     conditions.Add(myGrid_TableName & "." & filter(0) & " " & filter(1))
                 Else
                     conditions.Add(myGrid_TableName & "." & filter(0) & " = ?")
@@ -202,24 +258,51 @@ Namespace Tables
             If myGridNoAccess Then Throw New Exception("No access to " & myGrid_TableName)
         End Sub
 
-        ' The columns of a read: the table's own, and what a subclass adds.
-        Protected Overridable Function SelectList(ByVal parameters As List(Of Object)) As String
-            Return myGrid_TableName & ".*"
+        ' The columns of a read: the table's own, and each function aggregate as a subquery.
+        Private Function SelectList() As String
+            Dim list As String = myGrid_TableName & ".*"
+            If myAggregateFields Is Nothing Then Return list
+            For Each field As AggregateFields.AggregateField In myAggregateFields.Fields
+                If field.Procedure Is Nothing Then
+                    Dim conditions As New List(Of String)
+                    For Each pair As String() In field.Relations
+                        conditions.Add("myGridAggregate." & pair(1) & " = " & myGrid_TableName & "." & pair(0))
+                    Next
+                    list &= ", (SELECT " & field.FunctionName & "(" & field.Expression & ") FROM " & field.TableName & " myGridAggregate"
+                    If conditions.Count > 0 Then list &= " WHERE " & String.Join(" AND ", conditions.ToArray())
+                    list &= ") AS " & field.FieldName
+                End If
+            Next
+            Return list
         End Function
 
-        ' Called for each row read, with the connection open.
-        Protected Overridable Sub CompleteRow(ByVal row As DataRow)
+        ' Fills the procedure aggregates of a row read, with the connection open.
+        Private Sub CompleteRow(ByVal row As DataRow)
+            If myAggregateFields Is Nothing Then Return
+            For Each field As AggregateFields.AggregateField In myAggregateFields.Fields
+                If field.Procedure IsNot Nothing Then
+                    Dim marks As New List(Of String)
+                    Dim values As New List(Of Object)
+                    For Each column As String In field.Parameters
+                        marks.Add("?")
+                        values.Add(row(column))
+                    Next
+                    Dim value As Object = NewCommand("{CALL " & field.Procedure & "(" & String.Join(", ", marks.ToArray()) & ")}", values.ToArray()).ExecuteScalar()
+                    row(field.FieldName) = If(value, DBNull.Value)
+                End If
+            Next
         End Sub
 
         ''' <summary>
-        ''' Reads the rows that match the filters plus extra, in the reading order or its reverse;
+        ''' Reads the rows that match the filters (unless withFilters is False) plus extra, in the reading order or its reverse;
         ''' rowCount 0 reads them all.
         ''' </summary>
-        Private Function ReadRows(ByVal extraCondition As String, ByVal extraValues As List(Of Object), ByVal reverse As Boolean, ByVal rowCount As Integer) As List(Of DataRow)
+        Private Function ReadRows(ByVal extraCondition As String, ByVal extraValues As List(Of Object), ByVal reverse As Boolean, ByVal rowCount As Integer, Optional ByVal withFilters As Boolean = True) As List(Of DataRow)
             CheckAccess()
             Dim parameters As New List(Of Object)
-            Dim sql As String = "SELECT " & SelectList(parameters) & " FROM " & myGrid_TableName
-            Dim conditions As List(Of String) = FilterConditions(parameters)
+            Dim sql As String = "SELECT " & SelectList() & " FROM " & myGrid_TableName
+            Dim conditions As New List(Of String)
+            If withFilters Then conditions = FilterConditions(parameters)
             If extraCondition IsNot Nothing Then
                 conditions.Add(extraCondition)
                 parameters.AddRange(extraValues)
@@ -356,15 +439,20 @@ Namespace Tables
 
 #Region " Saving "
         ' The columns written to the database: not auto-increment, not computed.
-        Protected Overridable Function IsStored(ByVal column As DataColumn) As Boolean
-            Return Not myAutoIncrementColumns.Contains(column.ColumnName)
+        Private Function IsStored(ByVal column As DataColumn) As Boolean
+            If myAutoIncrementColumns.Contains(column.ColumnName) Then Return False
+            If myAggregateFields Is Nothing Then Return True
+            For Each field As AggregateFields.AggregateField In myAggregateFields.Fields
+                If field.FieldName = column.ColumnName Then Return False
+            Next
+            Return True
         End Function
 
         ' Copies the record with the row's key from the database into the row, without changes.
         Private Sub RefreshRow(ByVal row As DataRow)
             Dim values As New List(Of Object)
             values.Add(row(myKeyColumn))
-            Dim rows As List(Of DataRow) = ReadRows(myGrid_TableName & "." & myKeyColumn & " = ?", values, False, 1)
+            Dim rows As List(Of DataRow) = ReadRows(myGrid_TableName & "." & myKeyColumn & " = ?", values, False, 1, False)
             myLoading = True
             Try
                 If rows.Count > 0 Then row.ItemArray = rows(0).ItemArray
