@@ -1,4 +1,4 @@
-Imports System.Data.OleDb
+Imports System.Data.Odbc
 Imports myGrid.Tables.GeneralModule
 
 Partial Public Class LogonForm
@@ -79,11 +79,11 @@ Partial Public Class LogonForm
                 ' drop-down list databases before one is chosen.
                 If ParamInitialCatalog = "" Then
                     'Logon without initial catalog
-                    LocalConnectionString = "Provider=SQLOLEDB;Integrated Security=SSPI;Data Source=" & ServerName.Text
+                    LocalConnectionString = "DSN=" & ServerName.Text
                 Else
                     'Logon with initial catalog
-                    LocalConnectionString = "Provider=SQLOLEDB;Integrated Security=SSPI;Data Source=" & ServerName.Text & _
-                    ";Initial Catalog=" & ParamInitialCatalog
+                    LocalConnectionString = "DSN=" & ServerName.Text & _
+                    ";Database=" & ParamInitialCatalog
                 End If
             End If
 
@@ -93,22 +93,22 @@ Partial Public Class LogonForm
 
                 If ParamInitialCatalog = "" Then
                     'Logon without initial catalog
-                    LocalConnectionString = "Provider=SQLOLEDB;Data Source=" & ServerName.Text & _
-                    ";User Id=" & UserName.Text & _
-                    ";Password=" & Password.Text
+                    LocalConnectionString = "DSN=" & ServerName.Text & _
+                    ";Uid=" & UserName.Text & _
+                    ";Pwd=" & Password.Text
 
                 Else
                     'Logon with initial catalog
-                    LocalConnectionString = "Provider=SQLOLEDB;Data Source=" & ServerName.Text & _
-                    ";Initial Catalog=" & ParamInitialCatalog & _
-                    ";User Id=" & UserName.Text & _
-                    ";Password=" & Password.Text
+                    LocalConnectionString = "DSN=" & ServerName.Text & _
+                    ";Database=" & ParamInitialCatalog & _
+                    ";Uid=" & UserName.Text & _
+                    ";Pwd=" & Password.Text
 
                 End If
             End If
 
             'Setup database connection
-            myGrid_DataConnection = New OleDbConnection(LocalConnectionString)
+            myGrid_DataConnection = New OdbcConnection(LocalConnectionString)
 
             'Connect the database
             myGrid_DataConnection.Open()
@@ -169,8 +169,8 @@ Partial Public Class LogonForm
     Private Sub Database_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Database.DropDown
 
         Dim LocalSQLText As String
-        Dim LocalCommand As OleDbCommand
-        Dim LocalDataReader As OleDbDataReader
+        Dim LocalCommand As OdbcCommand
+        Dim LocalDataReader As OdbcDataReader
 
         ' The list is rebuilt on every drop-down, so it follows the current server and sign-in.
         Try
@@ -195,7 +195,7 @@ Partial Public Class LogonForm
         LocalSQLText = "Select name from sysdatabases"
 
         ' Connect leaves the connection closed, so it is reopened below before the reader runs.
-        LocalCommand = New OleDbCommand(LocalSQLText, myGrid_DataConnection)
+        LocalCommand = New OdbcCommand(LocalSQLText, myGrid_DataConnection)
         LocalCommand.Transaction = myGrid_DataTransaction
 
         'Connect the database
