@@ -108,6 +108,7 @@ Partial Public Class MDIForm
     Private Sub ConnectMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ConnectMenuItem.Click
         Dim LogonForm1 As New LogonForm(Me)
         LogonForm1.ShowDialog()
+        LogonForm1.Dispose()
     End Sub
 
     Private Sub ExitMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitMenuItem.Click

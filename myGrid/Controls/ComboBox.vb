@@ -1,10 +1,84 @@
 Namespace Controls
     ''' <summary>
-    ''' SKELETON: a combo box bound to a column.
+    ''' A combo box bound (property "text") to a column of its TabControl's root table. The text the
+    ''' user picks or types is written when he picks it or leaves the box, through the table's
+    ''' Column_Changing; a refusal is shown in a message box and the row's value comes back.
     ''' </summary>
     Public Class ComboBox
         Inherits System.Windows.Forms.ComboBox
 
-        Public myGridReadOnly As Boolean
+        Private myReadOnly As Boolean
+
+        Public Sub New()
+            MyBase.New()
+            AddHandler DataBindings.CollectionChanged, AddressOf DataBindings_CollectionChanged
+        End Sub
+
+        Public Property myGridReadOnly() As Boolean
+            Get
+                Return myReadOnly
+            End Get
+            Set(ByVal value As Boolean)
+                myReadOnly = value
+                myGridApplyReadOnly()
+            End Set
+        End Property
+
+        ' A combo box has no read-only state of its own.
+        Friend Sub myGridApplyReadOnly()
+            Me.Enabled = Not (myReadOnly OrElse TabControl.IsReadOnly(Me))
+        End Sub
+
+        Friend Sub myGridRefresh()
+            Dim binding As Binding = BoundValue.FindBinding(Me, "Text")
+            If binding Is Nothing Then Return
+            Dim row As DataRow = BoundValue.CurrentRow(Me, binding)
+            Me.Text = If(row Is Nothing, "", BoundValue.FormatValue(row(binding.BindingMemberInfo.BindingField), Nothing))
+        End Sub
+
+        ''' <summary>
+        ''' Writes the text into the current row when it differs from the row's value; when that
+        ''' fails the row's value comes back and the exception is passed on.
+        ''' </summary>
+        Friend Sub myGridCommit()
+            If Not Me.Enabled Then Return
+            Dim binding As Binding = BoundValue.FindBinding(Me, "Text")
+            Dim row As DataRow = BoundValue.CurrentRow(Me, binding)
+            If row Is Nothing Then Return
+            Dim column As DataColumn = row.Table.Columns(binding.BindingMemberInfo.BindingField)
+            If Me.Text = BoundValue.FormatValue(row(column), Nothing) Then Return
+            Try
+                BoundValue.WriteEntry(Me, row, column, BoundValue.ParseText(Me.Text, column.DataType))
+            Catch
+                myGridRefresh()
+                Throw
+            End Try
+            TabControl.RefreshAll(Me)
+        End Sub
+
+        Friend Sub myGridValidate()
+            Try
+                myGridCommit()
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
+            End Try
+        End Sub
+
+        Protected Overrides Sub OnSelectionChangeCommitted(ByVal e As EventArgs)
+            MyBase.OnSelectionChangeCommitted(e)
+            ' The text follows the picked item only after this event.
+            If Me.SelectedItem IsNot Nothing Then Me.Text = Me.SelectedItem.ToString()
+            myGridValidate()
+        End Sub
+
+        Protected Overrides Sub OnValidating(ByVal e As System.ComponentModel.CancelEventArgs)
+            MyBase.OnValidating(e)
+            myGridValidate()
+        End Sub
+
+        Private Sub DataBindings_CollectionChanged(ByVal sender As Object, ByVal e As System.ComponentModel.CollectionChangeEventArgs)
+            If e.Action = System.ComponentModel.CollectionChangeAction.Add Then BoundValue.PrepareBinding(TryCast(e.Element, Binding), Nothing)
+        End Sub
+
     End Class
 End Namespace
