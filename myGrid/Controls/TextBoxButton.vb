@@ -13,7 +13,10 @@ Namespace Controls
             MyBase.New()
             TextBox.Dock = DockStyle.Fill
             myButton.Dock = DockStyle.Right
-            myButton.Width = 22
+            myButton.Width = 24
+            ' A small font, so that "..." fits a button as low as the text box (Mono draws no
+            ' text that doesn't fit).
+            myButton.Font = New Font(myButton.Font.FontFamily, 6)
             myButton.TabStop = False
             myButton.Text = "..."
             ' Added last, the button is docked first, at the right.
