@@ -15,7 +15,7 @@ Namespace Controls
         Public myGridNoAccess As Boolean
 
         ' The list, and whether choosing a row writes into the sender.
-        Friend myGridListView As New ListView
+        Private myList As New ListView
         Private myChoosing As Boolean
         Private myChosenRow As DataRow
 
@@ -60,8 +60,8 @@ Namespace Controls
         ''' closes the form; does nothing when the form only lists.
         ''' </summary>
         Friend Sub myGridChoose(ByVal ParamIndex As Integer)
-            If Not myChoosing OrElse ParamIndex < 0 OrElse ParamIndex >= myGridListView.Items.Count Then Return
-            myChosenRow = CType(myGridListView.Items(ParamIndex).Tag, DataRow)
+            If Not myChoosing OrElse ParamIndex < 0 OrElse ParamIndex >= myList.Items.Count Then Return
+            myChosenRow = CType(myList.Items(ParamIndex).Tag, DataRow)
             Me.DialogResult = DialogResult.OK
         End Sub
 
@@ -70,17 +70,17 @@ Namespace Controls
             Dim widths As String() = If(myGridDisplayedColumnWidthList, "").Split(","c)
             Dim table As DataTable = myGridRootTable.myGrid_DataTable
             Me.Text = table.TableName
-            myGridListView.View = View.Details
-            myGridListView.FullRowSelect = True
-            myGridListView.MultiSelect = False
-            myGridListView.HideSelection = False
-            myGridListView.Dock = DockStyle.Fill
+            myList.View = View.Details
+            myList.FullRowSelect = True
+            myList.MultiSelect = False
+            myList.HideSelection = False
+            myList.Dock = DockStyle.Fill
             Dim totalWidth As Integer = 0
             For i As Integer = 0 To names.Length - 1
                 names(i) = names(i).Trim()
                 Dim width As Integer = 100
                 If i < widths.Length AndAlso widths(i).Trim() <> "" Then width = CInt(widths(i).Trim())
-                myGridListView.Columns.Add(names(i), width)
+                myList.Columns.Add(names(i), width)
                 totalWidth += width
             Next
             For Each row As DataRow In table.Rows
@@ -90,12 +90,12 @@ Namespace Controls
                         item.SubItems.Add(BoundValue.FormatValue(row(names(i)), Nothing))
                     Next
                     item.Tag = row
-                    myGridListView.Items.Add(item)
+                    myList.Items.Add(item)
                 End If
             Next
-            If myGridListView.Items.Count > 0 Then
-                myGridListView.Items(0).Selected = True
-                myGridListView.Items(0).Focused = True
+            If myList.Items.Count > 0 Then
+                myList.Items(0).Selected = True
+                myList.Items(0).Focused = True
             End If
 
             Dim buttons As New FlowLayoutPanel
@@ -114,20 +114,20 @@ Namespace Controls
                 Me.AcceptButton = okButton
             End If
             Me.CancelButton = closeButton
-            Me.Controls.Add(myGridListView)
+            Me.Controls.Add(myList)
             Me.Controls.Add(buttons)
             Me.ClientSize = New Size(Math.Max(300, Math.Min(900, totalWidth + 30)), 360)
             Me.StartPosition = FormStartPosition.CenterParent
             Me.MinimizeBox = False
             Me.MaximizeBox = False
             Me.ShowInTaskbar = False
-            AddHandler myGridListView.DoubleClick, AddressOf ListView_DoubleClick
-            AddHandler myGridListView.KeyDown, AddressOf ListView_KeyDown
+            AddHandler myList.DoubleClick, AddressOf ListView_DoubleClick
+            AddHandler myList.KeyDown, AddressOf ListView_KeyDown
         End Sub
 
         Private Function SelectedIndex() As Integer
-            If myGridListView.SelectedIndices.Count = 0 Then Return -1
-            Return myGridListView.SelectedIndices(0)
+            If myList.SelectedIndices.Count = 0 Then Return -1
+            Return myList.SelectedIndices(0)
         End Function
 
         Private Sub OkButton_Click(ByVal sender As Object, ByVal e As EventArgs)
