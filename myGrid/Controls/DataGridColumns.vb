@@ -1,38 +1,271 @@
+Imports System.Globalization
+
 Namespace Controls
     ''' <summary>
-    ''' SKELETON: a text column of a myGrid DataGrid.
+    ''' A text column of a myGrid DataGrid: shown with myGridFormat, masked with myGridPasswordChar;
+    ''' the text the user enters is parsed to the column's type and written through the table's
+    ''' Column_Changing (empty text is "" for text columns, DBNull for others).
     ''' </summary>
     Public Class DataGridTextBoxColumn
         Inherits System.Windows.Forms.DataGridTextBoxColumn
 
-        Public myGridFormat As String
-        Public myGridReadOnly As Boolean
-        Public myGridPasswordChar As Char
+        Private myPasswordChar As Char
+
+        Public Sub New()
+            MyBase.New()
+            NullText = ""
+        End Sub
+
+        ''' <summary>
+        ''' The format of the shown value, e.g. "G" or "c" (the column's Format).
+        ''' </summary>
+        Public Property myGridFormat() As String
+            Get
+                Return Format
+            End Get
+            Set(ByVal value As String)
+                Format = value
+            End Set
+        End Property
+
+        Public Property myGridReadOnly() As Boolean
+            Get
+                Return [ReadOnly]
+            End Get
+            Set(ByVal value As Boolean)
+                [ReadOnly] = value
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Shows every character of the cell as this one, in the cell and in its edit box; Chr(0)
+        ''' shows the text.
+        ''' </summary>
+        Public Property myGridPasswordChar() As Char
+            Get
+                Return myPasswordChar
+            End Get
+            Set(ByVal value As Char)
+                myPasswordChar = value
+                ' A multiline box shows no password characters.
+                TextBox.Multiline = (value = ChrW(0))
+                TextBox.PasswordChar = value
+                Invalidate()
+            End Set
+        End Property
+
+        ' The grid of this column, if it is a myGrid DataGrid.
+        Friend ReadOnly Property myGridGrid() As DataGrid
+            Get
+                If DataGridTableStyle Is Nothing Then Return Nothing
+                Return TryCast(DataGridTableStyle.DataGrid, DataGrid)
+            End Get
+        End Property
+
+        ' The value as the cell shows it when not masked.
+        Private Function FormatValue(ByVal ParamValue As Object) As String
+            If ParamValue Is Nothing OrElse IsDBNull(ParamValue) Then Return NullText
+            If Not String.IsNullOrEmpty(Format) AndAlso TypeOf ParamValue Is IFormattable Then
+                Return CType(ParamValue, IFormattable).ToString(Format, FormatInfo)
+            End If
+            Return Convert.ToString(ParamValue, CultureInfo.CurrentCulture)
+        End Function
+
+        ' The text the user entered as a value of the column's type.
+        Private Function ParseText(ByVal ParamText As String) As Object
+            Dim columnType As Type = PropertyDescriptor.PropertyType
+            If columnType Is GetType(String) Then Return ParamText
+            If ParamText.Trim() = "" Then Return DBNull.Value
+            Select Case Type.GetTypeCode(columnType)
+                Case TypeCode.Byte, TypeCode.Int16, TypeCode.Int32, TypeCode.Int64, TypeCode.SByte, TypeCode.UInt16, TypeCode.UInt32, TypeCode.UInt64, TypeCode.Decimal, TypeCode.Double, TypeCode.Single
+                    ' Any number style, so a value shown with a currency format ("c") reads back.
+                    Return Convert.ChangeType(Decimal.Parse(ParamText, NumberStyles.Any, CultureInfo.CurrentCulture), columnType)
+                Case TypeCode.DateTime
+                    Return DateTime.Parse(ParamText, CultureInfo.CurrentCulture)
+            End Select
+            Return ComponentModel.TypeDescriptor.GetConverter(columnType).ConvertFromString(Nothing, CultureInfo.CurrentCulture, ParamText)
+        End Function
+
+        ''' <summary>
+        ''' Shows the row's value in the edit box as if the user had typed it, so the grid counts the
+        ''' row as edited and the box writes back nothing else.
+        ''' </summary>
+        Friend Sub myGridShowCellValue(ByVal ParamSource As CurrencyManager, ByVal ParamRowNumber As Integer)
+            TextBox.Text = FormatValue(GetColumnValueAtRow(ParamSource, ParamRowNumber))
+        End Sub
+
+        Protected Overrides Sub Paint(ByVal g As Graphics, ByVal bounds As Rectangle, ByVal source As CurrencyManager, ByVal rowNum As Integer, ByVal backBrush As Brush, ByVal foreBrush As Brush, ByVal alignToRight As Boolean)
+            Dim text As String = FormatValue(GetColumnValueAtRow(source, rowNum))
+            If myPasswordChar <> ChrW(0) Then text = New String(myPasswordChar, text.Length)
+            PaintText(g, bounds, text, backBrush, foreBrush, alignToRight)
+        End Sub
+
+        ''' <summary>
+        ''' Writes the text the user entered (if changed) through the grid, which runs Column_Changing
+        ''' and shows what fails; a text that is no value of the column's type is shown as an error.
+        ''' </summary>
+        Protected Overrides Function Commit(ByVal dataSource As CurrencyManager, ByVal rowNum As Integer) As Boolean
+            Dim box As DataGridTextBox = TryCast(TextBox, DataGridTextBox)
+            Dim grid As DataGrid = myGridGrid
+            If grid Is Nothing OrElse box Is Nothing Then Return MyBase.Commit(dataSource, rowNum)
+            If Not box.IsInEditOrNavigateMode AndAlso rowNum < dataSource.Count Then
+                Dim text As String = box.Text
+                If text <> FormatValue(GetColumnValueAtRow(dataSource, rowNum)) Then
+                    Dim value As Object = Nothing
+                    Try
+                        value = ParseText(text)
+                    Catch ex As Exception
+                        MessageBox.Show("""" & text & """ is not a valid " & HeaderText)
+                    End Try
+                    If value IsNot Nothing Then grid.myGridWriteUserValue(rowNum, MappingName, value)
+                End If
+            End If
+            EndEdit()
+            Return True
+        End Function
     End Class
 
     ''' <summary>
-    ''' SKELETON: a check box column.
+    ''' A check box column: a click on the current cell (or Space) turns it on or off; no null state.
     ''' </summary>
     Public Class DataGridBoolColumn
         Inherits System.Windows.Forms.DataGridBoolColumn
-    End Class
 
-    ''' <summary>
-    ''' SKELETON: a text column with a button in the cell being edited.
-    ''' </summary>
-    Public Class DataGridTextBoxButtonColumn
-        Inherits DataGridTextBoxColumn
+        Public Sub New()
+            MyBase.New()
+            AllowNull = False
+        End Sub
 
-        Public Sub myGridSetImage(ByVal ParamImage As Boolean)
+        ''' <summary>
+        ''' A read-only cell (column, table style or grid) takes no click.
+        ''' </summary>
+        Protected Overrides Sub Edit(ByVal source As CurrencyManager, ByVal rowNum As Integer, ByVal bounds As Rectangle, ByVal [readOnly] As Boolean, ByVal displayText As String, ByVal cellIsVisible As Boolean)
+            MyBase.Edit(source, rowNum, bounds, [readOnly], displayText, cellIsVisible)
+            If [readOnly] OrElse Me.ReadOnly OrElse (DataGridTableStyle IsNot Nothing AndAlso DataGridTableStyle.ReadOnly) Then Abort(rowNum)
+        End Sub
+
+        ''' <summary>
+        ''' A changed value is written as the user's entry, through the table's Column_Changing.
+        ''' </summary>
+        Protected Overrides Sub SetColumnValueAtRow(ByVal lm As CurrencyManager, ByVal row As Integer, ByVal value As Object)
+            If Object.Equals(GetColumnValueAtRow(lm, row), value) Then Return
+            Dim grid As DataGrid = TryCast(DataGridTableStyle.DataGrid, DataGrid)
+            If grid Is Nothing Then
+                MyBase.SetColumnValueAtRow(lm, row, value)
+            Else
+                grid.myGridWriteUserValue(row, MappingName, If(value, DBNull.Value))
+            End If
         End Sub
     End Class
 
     ''' <summary>
-    ''' SKELETON: a column edited with a combo box.
+    ''' A text column whose cell, while edited, shows a button; the button raises the grid's
+    ''' myGridDataGridTextBoxButtonClicked with myGrid_ColumnName = MappingName.
+    ''' </summary>
+    Public Class DataGridTextBoxButtonColumn
+        Inherits DataGridTextBoxColumn
+
+        Private WithEvents myButton As New Button
+        Private WithEvents myBox As TextBox
+
+        Public Sub New()
+            MyBase.New()
+            myBox = TextBox
+            myButton.Visible = False
+            myButton.TabStop = False
+            myGridSetImage(False)
+        End Sub
+
+        ''' <summary>
+        ''' True: the button shows a picture (a blank placeholder while there is no art); False: "...".
+        ''' </summary>
+        Public Sub myGridSetImage(ByVal ParamImage As Boolean)
+            If ParamImage Then
+                myButton.Text = ""
+                myButton.Image = New Bitmap(12, 12)
+            Else
+                myButton.Image = Nothing
+                myButton.Text = "..."
+            End If
+        End Sub
+
+        Protected Overrides Sub SetDataGridInColumn(ByVal value As System.Windows.Forms.DataGrid)
+            MyBase.SetDataGridInColumn(value)
+            If value IsNot Nothing AndAlso myButton.Parent IsNot value Then value.Controls.Add(myButton)
+        End Sub
+
+        ''' <summary>
+        ''' The edit box, and the button at the right end of the cell.
+        ''' </summary>
+        Protected Overrides Sub Edit(ByVal source As CurrencyManager, ByVal rowNum As Integer, ByVal bounds As Rectangle, ByVal [readOnly] As Boolean, ByVal displayText As String, ByVal cellIsVisible As Boolean)
+            MyBase.Edit(source, rowNum, bounds, [readOnly], displayText, cellIsVisible)
+            If Not cellIsVisible Then Return
+            Dim size As Integer = Math.Max(bounds.Height - 1, 8)
+            myButton.Bounds = New Rectangle(bounds.Right - size - 1, bounds.Y, size, size)
+            If TextBox.Width > size Then TextBox.Width -= size
+            myButton.Visible = True
+            myButton.BringToFront()
+        End Sub
+
+        ' The button goes with the edit box.
+        Private Sub myBox_VisibleChanged(ByVal sender As Object, ByVal e As EventArgs) Handles myBox.VisibleChanged
+            If Not myBox.Visible Then myButton.Visible = False
+        End Sub
+
+        Private Sub myButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles myButton.Click
+            Dim grid As DataGrid = myGridGrid
+            If grid Is Nothing Then Return
+            grid.myGridRaiseTextBoxButtonClicked(MappingName)
+            If myBox.Visible Then myBox.Focus()
+        End Sub
+    End Class
+
+    ''' <summary>
+    ''' A column edited with a combo box (myGridcombo) over the cell; the choice is written to the
+    ''' cell as the user's entry when the cell is left.
     ''' </summary>
     Public Class DataGridComboBoxColumn
-        Inherits System.Windows.Forms.DataGridTextBoxColumn
+        Inherits DataGridTextBoxColumn
 
-        Public myGridcombo As New System.Windows.Forms.ComboBox
+        Public WithEvents myGridcombo As New System.Windows.Forms.ComboBox
+        Private WithEvents myBox As TextBox
+        Private mySettingCombo As Boolean
+
+        Public Sub New()
+            MyBase.New()
+            myBox = TextBox
+            myGridcombo.Visible = False
+            myGridcombo.TabStop = False
+        End Sub
+
+        Protected Overrides Sub SetDataGridInColumn(ByVal value As System.Windows.Forms.DataGrid)
+            MyBase.SetDataGridInColumn(value)
+            If value IsNot Nothing AndAlso myGridcombo.Parent IsNot value Then value.Controls.Add(myGridcombo)
+        End Sub
+
+        ''' <summary>
+        ''' An editable cell shows the combo box over it, holding the cell's text; the edit box stays
+        ''' behind it and takes the choice.
+        ''' </summary>
+        Protected Overrides Sub Edit(ByVal source As CurrencyManager, ByVal rowNum As Integer, ByVal bounds As Rectangle, ByVal [readOnly] As Boolean, ByVal displayText As String, ByVal cellIsVisible As Boolean)
+            MyBase.Edit(source, rowNum, bounds, [readOnly], displayText, cellIsVisible)
+            If Not cellIsVisible OrElse TextBox.ReadOnly Then Return
+            mySettingCombo = True
+            myGridcombo.Text = TextBox.Text
+            mySettingCombo = False
+            myGridcombo.Bounds = New Rectangle(bounds.X, bounds.Y, bounds.Width - 1, bounds.Height)
+            myGridcombo.Visible = True
+            myGridcombo.BringToFront()
+            myGridcombo.Focus()
+        End Sub
+
+        Private Sub myGridcombo_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles myGridcombo.TextChanged, myGridcombo.SelectedIndexChanged
+            If Not mySettingCombo AndAlso myGridcombo.Visible Then TextBox.Text = myGridcombo.Text
+        End Sub
+
+        ' The combo box goes with the edit box.
+        Private Sub myBox_VisibleChanged(ByVal sender As Object, ByVal e As EventArgs) Handles myBox.VisibleChanged
+            If Not myBox.Visible Then myGridcombo.Visible = False
+        End Sub
     End Class
 End Namespace
