@@ -30,20 +30,43 @@ Namespace Controls
         ''' <summary>
         ''' The table whose rows the grid shows and saves.
         ''' </summary>
-        ''' <remarks>
-        ''' Mono's grid loses its new row for good when its list goes from no row to one before the
-        ''' grid has a window (it cannot set the current cell then), so the window is made here,
-        ''' before the caller reads the rows.
-        ''' </remarks>
         Public Property myGridRootTable() As myGrid.Tables.RootTable
             Get
                 Return myRootTable
             End Get
             Set(ByVal value As myGrid.Tables.RootTable)
+                If myRootTable IsNot Nothing Then
+                    RemoveHandler myRootTable.myGrid_DataTable.RowChanging, AddressOf Table_RowChanging
+                    RemoveHandler myRootTable.myGrid_DataTable.RowChanged, AddressOf Table_RowChanged
+                End If
                 myRootTable = value
-                If value IsNot Nothing AndAlso Not IsHandleCreated Then CreateHandle()
+                If value IsNot Nothing Then
+                    AddHandler value.myGrid_DataTable.RowChanging, AddressOf Table_RowChanging
+                    AddHandler value.myGrid_DataTable.RowChanged, AddressOf Table_RowChanged
+                End If
             End Set
         End Property
+
+        ' Mono's grid sets its current cell when its list gets a first row; when it shows no row
+        ' then (read-only, or no window yet) that throws half-way and leaves the grid ignoring every
+        ' later move of the cursor. Its own re-entry guard makes it skip that step instead.
+        Private Shared ReadOnly mySettingCurrentCell As Reflection.FieldInfo = GetType(System.Windows.Forms.DataGrid).GetField("setting_current_cell", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Private myFirstRowGuard As Boolean
+
+        Private Sub Table_RowChanging(ByVal sender As Object, ByVal e As DataRowChangeEventArgs)
+            If e.Action = DataRowAction.Add AndAlso ListManager IsNot Nothing AndAlso ListManager.Count = 0 AndAlso mySettingCurrentCell IsNot Nothing AndAlso Not CBool(mySettingCurrentCell.GetValue(Me)) Then
+                mySettingCurrentCell.SetValue(Me, True)
+                myFirstRowGuard = True
+            End If
+        End Sub
+
+        Private Sub Table_RowChanged(ByVal sender As Object, ByVal e As DataRowChangeEventArgs)
+            If myFirstRowGuard Then
+                myFirstRowGuard = False
+                mySettingCurrentCell.SetValue(Me, False)
+                myCurrentRow = RowAt(CurrentCell.RowNumber)
+            End If
+        End Sub
 
         ''' <summary>
         ''' True when the user may only look at the rows: no cell is edited, no row added or deleted.
@@ -292,14 +315,31 @@ Namespace Controls
                 DeleteRows(SelectedRows())
                 Return True
             End If
+            If ColumnStyles().Count = 0 Then Return False
+            Dim boolColumn As DataGridBoolColumn = TryCast(ColumnStyles()(CurrentCell.ColumnNumber), DataGridBoolColumn)
+            If key = Keys.Space AndAlso boolColumn IsNot Nothing Then
+                ToggleCheckBox(boolColumn)
+                Return True
+            End If
             Dim row As DataRow = RowAt(CurrentCell.RowNumber)
-            If row Is Nothing OrElse row.RowState <> DataRowState.Detached OrElse ColumnStyles().Count = 0 Then Return False
+            If row Is Nothing OrElse row.RowState <> DataRowState.Detached Then Return False
             Dim lastColumn As Boolean = (CurrentCell.ColumnNumber = ColumnStyles().Count - 1)
             If Not (key = Keys.Down OrElse lastColumn AndAlso (key = Keys.Right OrElse key = Keys.Tab AndAlso (ParamKeyData And Keys.Shift) = 0)) Then Return False
             Dim textColumn As DataGridTextBoxColumn = TryCast(ColumnStyles()(CurrentCell.ColumnNumber), DataGridTextBoxColumn)
             If textColumn IsNot Nothing AndAlso Not CType(textColumn.TextBox, DataGridTextBox).IsInEditOrNavigateMode Then Return False
             Return Not IsNewRowTouched(row)
         End Function
+
+        ' Space turns the current check box on or off (Mono's grid leaves that to the mouse).
+        Private Sub ToggleCheckBox(ByVal ParamColumn As DataGridBoolColumn)
+            Dim cell As DataGridCell = CurrentCell
+            If myGridReadOnly OrElse ParamColumn.ReadOnly OrElse cell.RowNumber >= ListManager.Count Then Return
+            Dim value As Object = CType(ListManager.List(cell.RowNumber), DataRowView)(ParamColumn.MappingName)
+            ' The box shows the value again when its edit starts anew.
+            EndEdit(ParamColumn, cell.RowNumber, True)
+            myGridWriteUserValue(cell.RowNumber, ParamColumn.MappingName, IsDBNull(value) OrElse Not CBool(value))
+            CurrentCell = cell
+        End Sub
 
         Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean
             If ProcessRecordKey(keyData) Then Return True

@@ -131,15 +131,28 @@ Namespace Controls
     Public Class DataGridBoolColumn
         Inherits System.Windows.Forms.DataGridBoolColumn
 
+        ' Mono's column starts as if editing row 0 and paints that row's box from its edit state
+        ' until the first edit; False until that is undone.
+        Private myEditRowReset As Boolean
+
         Public Sub New()
             MyBase.New()
             AllowNull = False
+        End Sub
+
+        Protected Overrides Sub Paint(ByVal g As Graphics, ByVal bounds As Rectangle, ByVal source As CurrencyManager, ByVal rowNum As Integer, ByVal backBrush As Brush, ByVal foreBrush As Brush, ByVal alignToRight As Boolean)
+            If Not myEditRowReset Then
+                myEditRowReset = True
+                Abort(0)
+            End If
+            MyBase.Paint(g, bounds, source, rowNum, backBrush, foreBrush, alignToRight)
         End Sub
 
         ''' <summary>
         ''' A read-only cell (column, table style or grid) takes no click.
         ''' </summary>
         Protected Overrides Sub Edit(ByVal source As CurrencyManager, ByVal rowNum As Integer, ByVal bounds As Rectangle, ByVal [readOnly] As Boolean, ByVal displayText As String, ByVal cellIsVisible As Boolean)
+            myEditRowReset = True
             MyBase.Edit(source, rowNum, bounds, [readOnly], displayText, cellIsVisible)
             If [readOnly] OrElse Me.ReadOnly OrElse (DataGridTableStyle IsNot Nothing AndAlso DataGridTableStyle.ReadOnly) Then Abort(rowNum)
         End Sub
