@@ -386,20 +386,18 @@ Namespace Controls
             Dim table As myGrid.Tables.RootTable = myGridRootTable
             Dim index As Integer = CurrentCell.RowNumber
             Dim row As DataRow = RowAt(index)
-            If row Is Nothing OrElse row.RowState = DataRowState.Detached Then
-                ' On the new row: back to the last row read.
-                index = ListManager.Count
-                row = Nothing
-            End If
+            ' The rows read, without a new row not yet added (the last in the list).
+            Dim count As Integer = ListManager.Count
+            If count > 0 AndAlso RowAt(count - 1).RowState = DataRowState.Detached Then count -= 1
+            If index >= count Then row = Nothing
             Select Case ParamCommand
                 Case "First"
                     ' More records before the first row read: read the first ones again.
-                    If table.myGrid_DataTable.Rows.Count = 0 OrElse table.FindPrev(0) Then table.FindFirst(Math.Max(table.myGrid_DataTable.Rows.Count, 1))
+                    If count = 0 OrElse table.FindPrev(0) Then table.FindFirst(Math.Max(table.myGrid_DataTable.Rows.Count, 1))
                     index = 0
                 Case "Last"
-                    Dim count As Integer = table.myGrid_DataTable.Rows.Count
-                    If count = 0 OrElse table.FindNext(count - 1) Then table.FindLast(Math.Max(count, 1))
-                    index = ListManager.Count - 1
+                    If count = 0 OrElse table.FindNext(table.myGrid_DataTable.Rows.Count - 1) Then table.FindLast(Math.Max(table.myGrid_DataTable.Rows.Count, 1))
+                    index = table.myGrid_DataTable.Rows.Count - 1
                 Case "Previous"
                     If index > 0 Then
                         index -= 1
@@ -408,10 +406,10 @@ Namespace Controls
                     End If
                 Case "Next"
                     If row Is Nothing Then Return
-                    If index < ListManager.Count - 1 OrElse table.FindNext(table.SearchRowPosition(row)) Then index += 1
+                    If index < count - 1 OrElse table.FindNext(table.SearchRowPosition(row)) Then index += 1
             End Select
-            If ListManager.Count = 0 Then Return
-            CurrentCell = New DataGridCell(Math.Max(Math.Min(index, ListManager.Count - 1), 0), CurrentCell.ColumnNumber)
+            If table.myGrid_DataTable.Rows.Count = 0 Then Return
+            CurrentCell = New DataGridCell(Math.Max(Math.Min(index, table.myGrid_DataTable.Rows.Count - 1), 0), CurrentCell.ColumnNumber)
         End Sub
 #End Region
 

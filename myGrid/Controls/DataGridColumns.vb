@@ -179,27 +179,33 @@ Namespace Controls
         Inherits DataGridTextBoxColumn
 
         Private WithEvents myButton As New Button
-        Private WithEvents myBox As TextBox
+        Private WithEvents myBox As System.Windows.Forms.TextBox
 
         Public Sub New()
             MyBase.New()
             myBox = TextBox
             myButton.Visible = False
             myButton.TabStop = False
+            ' Not the grid's white.
+            myButton.BackColor = SystemColors.Control
+            myButton.Padding = New Padding(0)
             myGridSetImage(False)
         End Sub
 
         ''' <summary>
-        ''' True: the button shows a picture (a blank placeholder while there is no art); False: "...".
+        ''' True: the button shows a picture (a blank placeholder while there is no art); False:
+        ''' three dots (drawn: the cell is too low for the text "...").
         ''' </summary>
         Public Sub myGridSetImage(ByVal ParamImage As Boolean)
-            If ParamImage Then
-                myButton.Text = ""
-                myButton.Image = New Bitmap(12, 12)
-            Else
-                myButton.Image = Nothing
-                myButton.Text = "..."
+            Dim picture As New Bitmap(10, 4)
+            If Not ParamImage Then
+                Using g As Graphics = Graphics.FromImage(picture)
+                    For x As Integer = 0 To 8 Step 4
+                        g.FillRectangle(Brushes.Black, x, 1, 2, 2)
+                    Next
+                End Using
             End If
+            myButton.Image = picture
         End Sub
 
         Protected Overrides Sub SetDataGridInColumn(ByVal value As System.Windows.Forms.DataGrid)
@@ -213,9 +219,9 @@ Namespace Controls
         Protected Overrides Sub Edit(ByVal source As CurrencyManager, ByVal rowNum As Integer, ByVal bounds As Rectangle, ByVal [readOnly] As Boolean, ByVal displayText As String, ByVal cellIsVisible As Boolean)
             MyBase.Edit(source, rowNum, bounds, [readOnly], displayText, cellIsVisible)
             If Not cellIsVisible Then Return
-            Dim size As Integer = Math.Max(bounds.Height - 1, 8)
-            myButton.Bounds = New Rectangle(bounds.Right - size - 1, bounds.Y, size, size)
-            If TextBox.Width > size Then TextBox.Width -= size
+            Dim width As Integer = Math.Min(22, bounds.Width \ 2)
+            myButton.Bounds = New Rectangle(bounds.Right - width - 1, bounds.Y, width, bounds.Height - 1)
+            TextBox.Width = Math.Max(TextBox.Width - width, 0)
             myButton.Visible = True
             myButton.BringToFront()
         End Sub
@@ -241,7 +247,7 @@ Namespace Controls
         Inherits DataGridTextBoxColumn
 
         Public WithEvents myGridcombo As New System.Windows.Forms.ComboBox
-        Private WithEvents myBox As TextBox
+        Private WithEvents myBox As System.Windows.Forms.TextBox
         Private mySettingCombo As Boolean
 
         Public Sub New()
