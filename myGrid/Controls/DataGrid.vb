@@ -290,7 +290,7 @@ Namespace Controls
             Try
                 For Each row As DataRow In ParamRows
                     If row.RowState = DataRowState.Detached Then
-                        ListManager.CancelCurrentEdit()
+                        If row Is RowAt(cell.RowNumber) Then ListManager.CancelCurrentEdit()
                     Else
                         If row.HasVersion(DataRowVersion.Proposed) Then row.CancelEdit()
                         myGridRootTable.DeleteDB(row)
