@@ -112,7 +112,8 @@ Namespace Controls
         End Function
 
         ''' <summary>
-        ''' Writes a value into the current cell as if the user had typed it (LookUpForm uses it).
+        ''' Writes a value into the current cell as if the user had typed it (LookUpForm uses it):
+        ''' through Column_Changing, what that throws shown; the cell's edit starts anew with it.
         ''' </summary>
         Friend Sub myGridSetCurrentCellValue(ByVal ParamValue As Object)
             If ListManager Is Nothing OrElse ColumnStyles().Count = 0 Then Return
@@ -120,10 +121,11 @@ Namespace Controls
             If myGridReadOnly OrElse column.ReadOnly Then Return
             ' Mono edits the add row before adding it; moving onto it adds it.
             If CurrentCell.RowNumber >= ListManager.Count Then CurrentCell = CurrentCell
-            If myGridWriteUserValue(CurrentCell.RowNumber, column.MappingName, ParamValue) Then
-                Dim textColumn As DataGridTextBoxColumn = TryCast(column, DataGridTextBoxColumn)
-                If textColumn IsNot Nothing Then textColumn.myGridShowCellValue(ListManager, CurrentCell.RowNumber)
-            End If
+            Dim cell As DataGridCell = CurrentCell
+            ' The edit in progress would write its own value back when it ends.
+            EndEdit(column, cell.RowNumber, True)
+            myGridWriteUserValue(cell.RowNumber, column.MappingName, ParamValue)
+            CurrentCell = cell
         End Sub
 
         ''' <summary>
@@ -332,13 +334,9 @@ Namespace Controls
 
         ' Space turns the current check box on or off (Mono's grid leaves that to the mouse).
         Private Sub ToggleCheckBox(ByVal ParamColumn As DataGridBoolColumn)
-            Dim cell As DataGridCell = CurrentCell
-            If myGridReadOnly OrElse ParamColumn.ReadOnly OrElse cell.RowNumber >= ListManager.Count Then Return
-            Dim value As Object = CType(ListManager.List(cell.RowNumber), DataRowView)(ParamColumn.MappingName)
-            ' The box shows the value again when its edit starts anew.
-            EndEdit(ParamColumn, cell.RowNumber, True)
-            myGridWriteUserValue(cell.RowNumber, ParamColumn.MappingName, IsDBNull(value) OrElse Not CBool(value))
-            CurrentCell = cell
+            If CurrentCell.RowNumber >= ListManager.Count Then Return
+            Dim value As Object = CType(ListManager.List(CurrentCell.RowNumber), DataRowView)(ParamColumn.MappingName)
+            myGridSetCurrentCellValue(IsDBNull(value) OrElse Not CBool(value))
         End Sub
 
         Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean

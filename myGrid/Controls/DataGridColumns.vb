@@ -86,14 +86,6 @@ Namespace Controls
             Return ComponentModel.TypeDescriptor.GetConverter(columnType).ConvertFromString(Nothing, CultureInfo.CurrentCulture, ParamText)
         End Function
 
-        ''' <summary>
-        ''' Shows the row's value in the edit box as if the user had typed it, so the grid counts the
-        ''' row as edited and the box writes back nothing else.
-        ''' </summary>
-        Friend Sub myGridShowCellValue(ByVal ParamSource As CurrencyManager, ByVal ParamRowNumber As Integer)
-            TextBox.Text = FormatValue(GetColumnValueAtRow(ParamSource, ParamRowNumber))
-        End Sub
-
         Protected Overrides Sub Paint(ByVal g As Graphics, ByVal bounds As Rectangle, ByVal source As CurrencyManager, ByVal rowNum As Integer, ByVal backBrush As Brush, ByVal foreBrush As Brush, ByVal alignToRight As Boolean)
             Dim text As String = FormatValue(GetColumnValueAtRow(source, rowNum))
             If myPasswordChar <> ChrW(0) Then text = New String(myPasswordChar, text.Length)
