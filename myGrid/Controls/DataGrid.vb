@@ -26,6 +26,8 @@ Namespace Controls
         Private myNewRowValues As Object()
         ' True while a row is saved or deleted, so the grid events that raises save nothing.
         Private myBusy As Boolean
+        ' True while the focus leaves the grid.
+        Private myLeaving As Boolean
 
         ''' <summary>
         ''' The table whose rows the grid shows and saves.
@@ -104,7 +106,7 @@ Namespace Controls
                 Invalidate()
                 Return True
             Catch ex As Exception
-                MessageBox.Show(ex.Message)
+                myGridShowMessage(ex.Message)
                 Return False
             Finally
                 If myGridRootTable IsNot Nothing Then myGridRootTable.myGridFlagColumnChanging = False
@@ -185,7 +187,7 @@ Namespace Controls
                     ParamRow.RejectChanges()
                 End If
                 Invalidate()
-                MessageBox.Show(ex.Message)
+                myGridShowMessage(ex.Message)
                 Return False
             Finally
                 myBusy = False
@@ -253,8 +255,25 @@ Namespace Controls
         ''' Leaving the grid leaves its row too: the row is saved.
         ''' </summary>
         Protected Overrides Sub OnLeave(ByVal e As EventArgs)
-            MyBase.OnLeave(e)
-            SaveRow(myCurrentRow)
+            myLeaving = True
+            Try
+                MyBase.OnLeave(e)
+                SaveRow(myCurrentRow)
+            Finally
+                myLeaving = False
+            End Try
+        End Sub
+
+        ''' <summary>
+        ''' Shows a refusal or failure; while the focus leaves the grid, once that is done (a
+        ''' message box in the midst of it leaves Mono's window unable to take the focus again).
+        ''' </summary>
+        Friend Sub myGridShowMessage(ByVal ParamText As String)
+            If myLeaving AndAlso IsHandleCreated Then
+                BeginInvoke(New MethodInvoker(Sub() MessageBox.Show(ParamText)))
+            Else
+                MessageBox.Show(ParamText)
+            End If
         End Sub
 
         ''' <summary>
@@ -299,7 +318,7 @@ Namespace Controls
                     End If
                 Next
             Catch ex As Exception
-                MessageBox.Show(ex.Message)
+                myGridShowMessage(ex.Message)
             Finally
                 myBusy = False
             End Try

@@ -107,7 +107,7 @@ Namespace Controls
                     Try
                         value = ParseText(text)
                     Catch ex As Exception
-                        MessageBox.Show("""" & text & """ is not a valid " & HeaderText)
+                        grid.myGridShowMessage("""" & text & """ is not a valid " & HeaderText)
                     End Try
                     If value IsNot Nothing Then grid.myGridWriteUserValue(rowNum, MappingName, value)
                 End If
