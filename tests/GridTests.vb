@@ -141,6 +141,7 @@ Public Class GridTests
         Assert.Equal(54D, CDec(lines.Rows(1)("SPTotalUnitPrice")))
         Dim header As DataRow = card.TabControl1.myGridRootTable.myGrid_CurrentRow
         Assert.Equal(55D, CDec(header("TotalInvoicedAmount")))
+        Assert.Equal(55D.ToString("c"), card.TotalInvoicedAmount.Text)
         Assert.True(CDate(header("LastUpdateStamp")) > #1/1/2000#)
 
         card.DataGrid1.CurrentCell = New DataGridCell(1, 0)

@@ -27,8 +27,12 @@ Namespace Controls
                 Return myRootTable
             End Get
             Set(ByVal value As myGrid.Tables.RootTable)
+                If myRootTable IsNot Nothing Then RemoveHandler myRootTable.myGrid_DataTable.RowChanged, AddressOf Table_RowChanged
                 myRootTable = value
-                If value IsNot Nothing Then SetBindingContext(Me, value.myGrid_BindingContext)
+                If value IsNot Nothing Then
+                    SetBindingContext(Me, value.myGrid_BindingContext)
+                    AddHandler value.myGrid_DataTable.RowChanged, AddressOf Table_RowChanged
+                End If
             End Set
         End Property
 
@@ -170,6 +174,12 @@ Namespace Controls
                 Next
             End If
             RefreshAll(Me)
+        End Sub
+
+        ' The current row changed by other code (a line saved in a grid stamps and saves the
+        ' header, and its aggregates are read again): the controls show it anew.
+        Private Sub Table_RowChanged(ByVal sender As Object, ByVal e As DataRowChangeEventArgs)
+            If e.Row Is myRootTable.myGrid_CurrentRow Then RefreshControls(Me)
         End Sub
 
 #Region " The controls on the pages "
