@@ -30,10 +30,7 @@ Namespace Controls
         End Sub
 
         Friend Sub myGridRefresh()
-            Dim binding As Binding = BoundValue.FindBinding(Me, "Text")
-            If binding Is Nothing Then Return
-            Dim row As DataRow = BoundValue.CurrentRow(Me, binding)
-            Me.Text = If(row Is Nothing, "", BoundValue.FormatValue(row(binding.BindingMemberInfo.BindingField), Nothing))
+            BoundValue.ShowText(Me, Nothing)
         End Sub
 
         ''' <summary>
@@ -42,13 +39,8 @@ Namespace Controls
         ''' </summary>
         Friend Sub myGridCommit()
             If Not Me.Enabled Then Return
-            Dim binding As Binding = BoundValue.FindBinding(Me, "Text")
-            Dim row As DataRow = BoundValue.CurrentRow(Me, binding)
-            If row Is Nothing Then Return
-            Dim column As DataColumn = row.Table.Columns(binding.BindingMemberInfo.BindingField)
-            If Me.Text = BoundValue.FormatValue(row(column), Nothing) Then Return
             Try
-                BoundValue.WriteEntry(Me, row, column, BoundValue.ParseText(Me.Text, column.DataType))
+                If Not BoundValue.WriteText(Me, Nothing) Then Return
             Catch
                 myGridRefresh()
                 Throw

@@ -82,14 +82,7 @@ Namespace Controls
         ''' Shows the current row's value again.
         ''' </summary>
         Friend Sub myGridRefresh()
-            Dim binding As Binding = BoundValue.FindBinding(Me, "Text")
-            If binding Is Nothing Then Return
-            Dim row As DataRow = BoundValue.CurrentRow(Me, binding)
-            If row Is Nothing Then
-                Me.Text = ""
-            Else
-                Me.Text = BoundValue.FormatValue(row(binding.BindingMemberInfo.BindingField), myFormat)
-            End If
+            BoundValue.ShowText(Me, myFormat)
         End Sub
 
         ''' <summary>
@@ -99,14 +92,8 @@ Namespace Controls
         ''' </summary>
         Friend Sub myGridCommit()
             If Me.ReadOnly Then Return
-            Dim binding As Binding = BoundValue.FindBinding(Me, "Text")
-            If binding Is Nothing Then Return
-            Dim row As DataRow = BoundValue.CurrentRow(Me, binding)
-            If row Is Nothing Then Return
-            Dim column As DataColumn = row.Table.Columns(binding.BindingMemberInfo.BindingField)
-            If Me.Text = BoundValue.FormatValue(row(column), myFormat) Then Return
             Try
-                BoundValue.WriteEntry(Me, row, column, BoundValue.ParseText(Me.Text, column.DataType))
+                If Not BoundValue.WriteText(Me, myFormat) Then Return
             Catch
                 myGridRefresh()
                 Throw
@@ -195,6 +182,30 @@ Namespace Controls
             Dim view As DataRowView = TryCast(manager.Current, DataRowView)
             If view Is Nothing Then Return Nothing
             Return view.Row
+        End Function
+
+        ''' <summary>
+        ''' Shows the current row's value of the control's "Text" binding, formatted; "" with no row.
+        ''' </summary>
+        Friend Sub ShowText(ByVal ParamControl As Control, ByVal ParamFormat As String)
+            Dim binding As Binding = FindBinding(ParamControl, "Text")
+            If binding Is Nothing Then Return
+            Dim row As DataRow = CurrentRow(ParamControl, binding)
+            ParamControl.Text = If(row Is Nothing, "", FormatValue(row(binding.BindingMemberInfo.BindingField), ParamFormat))
+        End Sub
+
+        ''' <summary>
+        ''' Writes the control's text into the current row as the user's entry when it differs from
+        ''' the row's value shown with ParamFormat (True); throws what Column_Changing throws.
+        ''' </summary>
+        Friend Function WriteText(ByVal ParamControl As Control, ByVal ParamFormat As String) As Boolean
+            Dim binding As Binding = FindBinding(ParamControl, "Text")
+            Dim row As DataRow = CurrentRow(ParamControl, binding)
+            If row Is Nothing Then Return False
+            Dim column As DataColumn = row.Table.Columns(binding.BindingMemberInfo.BindingField)
+            If ParamControl.Text = FormatValue(row(column), ParamFormat) Then Return False
+            WriteEntry(ParamControl, row, column, ParseText(ParamControl.Text, column.DataType))
+            Return True
         End Function
 
         Friend Function FormatValue(ByVal ParamValue As Object, ByVal ParamFormat As String) As String

@@ -8,7 +8,7 @@ Namespace Tables
     Public Class DataRelation
 
         Public myGrid_ParentTable As RootTable
-        Public myGrid_ChildTable As RootTable
+        Private myChildTable As RootTable
 
         ' (parent column, child column) pairs.
         Private myColumns As New List(Of String())
@@ -16,11 +16,11 @@ Namespace Tables
 
         Public Sub New(ByVal ParamParentTable As RootTable, ByVal ParamChildTable As RootTable)
             myGrid_ParentTable = ParamParentTable
-            myGrid_ChildTable = ParamChildTable
-            myGrid_ChildTable.myGrid_DataRelation = Me
+            myChildTable = ParamChildTable
+            myChildTable.myGrid_DataRelation = Me
             AddHandler myGrid_ParentTable.myGrid_CurrencyManager.CurrentChanged, AddressOf Parent_CurrentChanged
             AddHandler myGrid_ParentTable.myGrid_CurrencyManager.PositionChanged, AddressOf Parent_CurrentChanged
-            AddHandler myGrid_ChildTable.myGrid_DataTable.TableNewRow, AddressOf Child_TableNewRow
+            AddHandler myChildTable.myGrid_DataTable.TableNewRow, AddressOf Child_TableNewRow
         End Sub
 
         Public Sub myGridSetColumnRelation(ByVal ParamParentColumn As String, ByVal ParamChildColumn As String)
@@ -41,13 +41,13 @@ Namespace Tables
             If key = myLoadedKey Then Return
             myLoadedKey = key
             If parentRow Is Nothing Then
-                myGrid_ChildTable.myGrid_DataTable.Clear()
+                myChildTable.myGrid_DataTable.Clear()
                 Return
             End If
             For Each pair As String() In myColumns
-                myGrid_ChildTable.SetRelationFilter(pair(1), parentRow(pair(0)).ToString())
+                myChildTable.SetRelationFilter(pair(1), parentRow(pair(0)).ToString())
             Next
-            myGrid_ChildTable.FindFirst(e_ReadTable.MasterTable)
+            myChildTable.FindFirst(e_ReadTable.MasterTable)
         End Sub
 
         Private Sub Child_TableNewRow(ByVal sender As Object, ByVal e As DataTableNewRowEventArgs)

@@ -219,7 +219,7 @@ Namespace Tables
             For Each op As String In New String() {"<>", "<=", ">=", "=", "<", ">"}
                 If text.StartsWith(op) Then Return True
             Next
-            Return text.ToUpper.StartsWith("LIKE ") OrElse text.ToUpper.StartsWith("NOT LIKE ")
+            Return text.ToUpper.StartsWith("LIKE ")
         End Function
 
         ' The WHERE conditions of the filters, their values added to parameters.
@@ -359,23 +359,23 @@ Namespace Tables
         ''' Replaces the rows with the first rowCount records in the reading order.
         ''' </summary>
         Public Function FindFirst(ByVal ParamRowCount As Integer) As Boolean
-            CheckAccess()
-            ' Clear frees the records of detached rows too, so it comes before the read.
-            myGrid_DataTable.Clear()
-            Dim rows As List(Of DataRow) = ReadRows(Nothing, Nothing, False, ParamRowCount)
-            AddRows(rows, -1)
-            Return rows.Count > 0
+            Return ReplaceRows(False, ParamRowCount)
         End Function
 
         ''' <summary>
         ''' Replaces the rows with the last rowCount records, kept in the reading order.
         ''' </summary>
         Public Function FindLast(ByVal ParamRowCount As Integer) As Boolean
+            Return ReplaceRows(True, ParamRowCount)
+        End Function
+
+        ' Replaces the rows with the first (or, reverse, the last) rowCount records.
+        Private Function ReplaceRows(ByVal reverse As Boolean, ByVal rowCount As Integer) As Boolean
             CheckAccess()
             ' Clear frees the records of detached rows too, so it comes before the read.
             myGrid_DataTable.Clear()
-            Dim rows As List(Of DataRow) = ReadRows(Nothing, Nothing, True, ParamRowCount)
-            AddRows(rows, 0)
+            Dim rows As List(Of DataRow) = ReadRows(Nothing, Nothing, reverse, rowCount)
+            AddRows(rows, If(reverse, 0, -1))
             Return rows.Count > 0
         End Function
 
