@@ -122,15 +122,21 @@ Public Class CardTests
         card.SalesPersonCode.TextBox.myGridValidate()
         Assert.Equal("Sue", card.SalesPersonName.Text)
 
+        ' Leaving the box by a click elsewhere: the refusal shows once the focus has moved on.
+        card.SalesPersonCode.TextBox.Focus()
         card.SalesPersonCode.TextBox.Text = "S9"
-        card.SalesPersonCode.TextBox.myGridValidate()
+        card.City.Focus()
+        Assert.Empty(myWatcher.Messages)
+        Application.DoEvents()
         Assert.Equal("Invalid SalesPersonCode", myWatcher.Messages.Last())
         Assert.Equal("S2", card.SalesPersonCode.TextBox.Text)
+        Assert.True(card.City.Focused)
 
         myWatcher.LookupRow = 0
         card.SalesPersonCode.myGridButtonClick()
         Assert.Equal("S1|S2", myWatcher.Lookups.Last())
         Assert.Equal("Sam", card.SalesPersonName.Text)
+        Assert.True(card.SalesPersonCode.TextBox.Focused)
 
         card.CurrencyCode.TextBox.Text = "GBP"
         card.CurrencyCode.TextBox.myGridValidate()

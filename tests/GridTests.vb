@@ -109,9 +109,13 @@ Public Class GridTests
         card.CustomerCode.TextBox.Text = "C9"
         card.CustomerCode.TextBox.myGridValidate()
         Assert.Equal("Invalid CustomerCode", myWatcher.Messages.Last())
-        card.CustomerCode.TextBox.Text = "C1"
-        card.CustomerCode.TextBox.myGridValidate()
+        myWatcher.LookupRow = 0
+        card.CustomerCode.myGridButtonClick()
         Assert.Equal("Acme|Oslo|Acme Dock|Sam|Euro", String.Join("|", card.CompanyName1.Text, card.City.Text, card.ShipName.Text, card.SalesPersonName.Text, card.CurrencyName.Text))
+        ' The box that opened the lookup has the focus again, so Save reaches the header.
+        Assert.True(card.CustomerCode.TextBox.Focused)
+        card.myGridRecordCommand("Save")
+        Assert.Equal("C1", TestDatabase.Scalar("SELECT CustomerCode FROM OrderHeader WHERE OrderCode = 'SO44'"))
         TestDatabase.Mariadb(TestDatabase.Name, "UPDATE OrderHeader SET ShipmentDate = '2021-02-03 04:05:06', ShipmentTime = '2021-02-03 04:05:06' WHERE OrderCode = 'SO1'")
         card.TabControl1.myGridRecordCommand("First")
         Assert.Equal(New Date(2021, 2, 3).ToString("d") & " " & New Date(2021, 2, 3, 4, 5, 6).ToString("t"), card.ShipmentDate.Text & " " & card.ShipmentTime.Text)

@@ -48,11 +48,14 @@ Namespace Controls
             TabControl.RefreshAll(Me)
         End Sub
 
-        Friend Sub myGridValidate()
+        ''' <summary>
+        ''' Writes the text; a refusal is shown in a message box, with ParamLeaving once the focus has moved.
+        ''' </summary>
+        Friend Sub myGridValidate(Optional ByVal ParamLeaving As Boolean = False)
             Try
                 myGridCommit()
             Catch ex As Exception
-                MessageBox.Show(ex.Message)
+                UserMessage.Show(Me, ex.Message, ParamLeaving)
             End Try
         End Sub
 
@@ -65,7 +68,7 @@ Namespace Controls
 
         Protected Overrides Sub OnValidating(ByVal e As System.ComponentModel.CancelEventArgs)
             MyBase.OnValidating(e)
-            myGridValidate()
+            myGridValidate(True)
         End Sub
 
         Private Sub DataBindings_CollectionChanged(ByVal sender As Object, ByVal e As System.ComponentModel.CollectionChangeEventArgs)

@@ -265,15 +265,10 @@ Namespace Controls
         End Sub
 
         ''' <summary>
-        ''' Shows a refusal or failure; while the focus leaves the grid, once that is done (a
-        ''' message box in the midst of it leaves Mono's window unable to take the focus again).
+        ''' Shows a refusal or failure; while the focus leaves the grid, once that is done.
         ''' </summary>
         Friend Sub myGridShowMessage(ByVal ParamText As String)
-            If myLeaving AndAlso IsHandleCreated Then
-                BeginInvoke(New MethodInvoker(Sub() MessageBox.Show(ParamText)))
-            Else
-                MessageBox.Show(ParamText)
-            End If
+            UserMessage.Show(Me, ParamText, myLeaving)
         End Sub
 
         ''' <summary>

@@ -52,6 +52,9 @@ Namespace Controls
                 End If
             Finally
                 Me.Dispose()
+                ' Under Mono no control has the focus after the dialog: the box that opened it takes
+                ' it back, so that the toolbar's commands reach its TabControl.
+                If box IsNot Nothing Then box.Focus()
             End Try
         End Sub
 

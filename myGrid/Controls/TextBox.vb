@@ -102,10 +102,10 @@ Namespace Controls
         End Sub
 
         ''' <summary>
-        ''' What leaving the box does: writes the text (a refusal is shown in a message box) and, with
-        ''' myGrid_AutoInsert on a new row, inserts the row.
+        ''' What leaving the box does: writes the text (a refusal is shown in a message box, with
+        ''' ParamLeaving once the focus has moved) and, with myGrid_AutoInsert on a new row, inserts the row.
         ''' </summary>
-        Friend Sub myGridValidate()
+        Friend Sub myGridValidate(Optional ByVal ParamLeaving As Boolean = False)
             Try
                 myGridCommit()
                 If myGrid_AutoInsert AndAlso Not Me.ReadOnly Then
@@ -117,7 +117,7 @@ Namespace Controls
                     End If
                 End If
             Catch ex As Exception
-                MessageBox.Show(ex.Message)
+                UserMessage.Show(Me, ex.Message, ParamLeaving)
             End Try
         End Sub
 
@@ -131,7 +131,7 @@ Namespace Controls
 
         Protected Overrides Sub OnValidating(ByVal e As System.ComponentModel.CancelEventArgs)
             MyBase.OnValidating(e)
-            myGridValidate()
+            myGridValidate(True)
         End Sub
 
         Private Sub DataBindings_CollectionChanged(ByVal sender As Object, ByVal e As System.ComponentModel.CollectionChangeEventArgs)
