@@ -116,6 +116,16 @@ Public Class GridTests
         Assert.True(card.CustomerCode.TextBox.Focused)
         card.myGridRecordCommand("Save")
         Assert.Equal("C1", TestDatabase.Scalar("SELECT CustomerCode FROM OrderHeader WHERE OrderCode = 'SO44'"))
+
+        ' The next new order shows none of SO44's lines, and its own line takes its code.
+        Type(card.DataGrid1, 0, "ProductCode", "P1")
+        card.DataGrid1.myGridRecordCommand("Save")
+        card.TabControl1.myGridRecordCommand("New")
+        Assert.Equal(0, card.DataGrid1.myGridRootTable.myGrid_DataTable.Rows.Count)
+        card.OrderCode.myGridValidate()
+        Type(card.DataGrid1, 0, "ProductCode", "P2")
+        card.DataGrid1.myGridRecordCommand("Save")
+        Assert.Equal("SO44:P1,SO45:P2", String.Join(",", From order In New String() {"SO44", "SO45"} Select order & ":" & CStr(TestDatabase.Scalar("SELECT GROUP_CONCAT(ProductCode) FROM OrderDetail WHERE OrderCode = '" & order & "'"))))
         TestDatabase.Mariadb(TestDatabase.Name, "UPDATE OrderHeader SET ShipmentDate = '2021-02-03 04:05:06', ShipmentTime = '2021-02-03 04:05:06' WHERE OrderCode = 'SO1'")
         card.TabControl1.myGridRecordCommand("First")
         Assert.Equal(New Date(2021, 2, 3).ToString("d") & " " & New Date(2021, 2, 3, 4, 5, 6).ToString("t"), card.ShipmentDate.Text & " " & card.ShipmentTime.Text)
@@ -129,6 +139,13 @@ Public Class GridTests
         card.TabControl1.myGridRecordCommand("Next")
         Assert.Equal("SO2", card.OrderCode.Text)
         Assert.Equal(2, lines.Rows.Count)
+        ' A key press that Mono hands the ProductCode box after it has left row 0 (Tab) writes
+        ' nothing into the row entered next.
+        card.DataGrid1.CurrentCell = New DataGridCell(0, ColumnIndex(card.DataGrid1, "ProductCode"))
+        card.DataGrid1.CurrentCell = New DataGridCell(0, ColumnIndex(card.DataGrid1, "ProductName"))
+        CType(CType(card.DataGrid1.TableStyles(0).GridColumnStyles("ProductCode"), System.Windows.Forms.DataGridTextBoxColumn).TextBox, DataGridTextBox).IsInEditOrNavigateMode = False
+        MoveTo(card.DataGrid1, 1)
+        Assert.Equal("P2", lines.Rows(1)("ProductCode"))
         card.TabControl1.myGridRecordCommand("Previous")
         Assert.Equal(1, lines.Rows.Count)
 

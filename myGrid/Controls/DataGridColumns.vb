@@ -10,6 +10,8 @@ Namespace Controls
         Inherits System.Windows.Forms.DataGridTextBoxColumn
 
         Private myPasswordChar As Char
+        ' The row the edit box was last opened on.
+        Private myEditRow As Integer = -1
 
         Public Sub New()
             MyBase.New()
@@ -92,15 +94,22 @@ Namespace Controls
             PaintText(g, bounds, text, backBrush, foreBrush, alignToRight)
         End Sub
 
+        Protected Overrides Sub Edit(ByVal source As CurrencyManager, ByVal rowNum As Integer, ByVal bounds As Rectangle, ByVal [readOnly] As Boolean, ByVal displayText As String, ByVal cellIsVisible As Boolean)
+            myEditRow = rowNum
+            MyBase.Edit(source, rowNum, bounds, [readOnly], displayText, cellIsVisible)
+        End Sub
+
         ''' <summary>
         ''' Writes the text the user entered (if changed) through the grid, which runs Column_Changing
         ''' and shows what fails; a text that is no value of the column's type is shown as an error.
+        ''' Only into the row the box was opened on: Mono ends the edit again once the current cell
+        ''' is another row's, before the box holds that row's text.
         ''' </summary>
         Protected Overrides Function Commit(ByVal dataSource As CurrencyManager, ByVal rowNum As Integer) As Boolean
             Dim box As DataGridTextBox = TryCast(TextBox, DataGridTextBox)
             Dim grid As DataGrid = myGridGrid
             If grid Is Nothing OrElse box Is Nothing Then Return MyBase.Commit(dataSource, rowNum)
-            If Not box.IsInEditOrNavigateMode AndAlso rowNum < dataSource.Count Then
+            If Not box.IsInEditOrNavigateMode AndAlso rowNum = myEditRow AndAlso rowNum < dataSource.Count Then
                 Dim text As String = box.Text
                 If text <> FormatValue(GetColumnValueAtRow(dataSource, rowNum)) Then
                     Dim value As Object = Nothing

@@ -20,6 +20,7 @@ Namespace Tables
             myChildTable.myGrid_DataRelation = Me
             AddHandler myGrid_ParentTable.myGrid_CurrencyManager.CurrentChanged, AddressOf Parent_CurrentChanged
             AddHandler myGrid_ParentTable.myGrid_CurrencyManager.PositionChanged, AddressOf Parent_CurrentChanged
+            AddHandler myGrid_ParentTable.myGrid_DataTable.RowChanged, AddressOf Parent_RowChanged
             AddHandler myChildTable.myGrid_DataTable.TableNewRow, AddressOf Child_TableNewRow
         End Sub
 
@@ -48,6 +49,12 @@ Namespace Tables
                 myChildTable.SetRelationFilter(pair(1), parentRow(pair(0)).ToString())
             Next
             myChildTable.FindFirst(e_ReadTable.MasterTable)
+        End Sub
+
+        ' The current row's related values set by code (OrderHeader.Pre_OnInsert numbers a new
+        ' order) are followed too.
+        Private Sub Parent_RowChanged(ByVal sender As Object, ByVal e As DataRowChangeEventArgs)
+            If e.Row Is myGrid_ParentTable.myGrid_CurrentRow Then Parent_CurrentChanged(sender, e)
         End Sub
 
         Private Sub Child_TableNewRow(ByVal sender As Object, ByVal e As DataTableNewRowEventArgs)
