@@ -31,9 +31,11 @@ if ! sql -e 'SELECT 1' >/dev/null 2>&1; then
     sql -e 'SELECT 1' >/dev/null || { echo "MariaDB did not start" >&2; exit 1; }
 fi
 
-# (b) master: only the view that lists the databases, as SQL Server's sysdatabases does.
+# (b) master: only the view that lists the databases, as SQL Server's sysdatabases does; like
+# SQL Server's, every login may read it.
 sql -e "CREATE DATABASE IF NOT EXISTS master;
-CREATE OR REPLACE VIEW master.sysdatabases AS SELECT schema_name AS name FROM information_schema.schemata;"
+CREATE OR REPLACE VIEW master.sysdatabases AS SELECT schema_name AS name FROM information_schema.schemata;
+GRANT SELECT ON master.* TO PUBLIC;"
 
 # (c) The ODBC driver and the system data source "(local)".
 DRIVER="MariaDB Unicode"

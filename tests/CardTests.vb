@@ -43,7 +43,15 @@ Public Class CardTests
             logon.ServerName.Text = "(local)"
             logon.TestConnection.PerformClick()
             Assert.Equal("Success", myWatcher.Messages.Last())
-            GetType(ComboBox).GetMethod("OnDropDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(logon.Database, New Object() {EventArgs.Empty})
+            Dim dropDown As Reflection.MethodInfo = GetType(ComboBox).GetMethod("OnDropDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            dropDown.Invoke(logon.Database, New Object() {EventArgs.Empty})
+            Assert.Contains("myGrid Solution - Demo Application", logon.Database.Items.Cast(Of String))
+            ' Any login may list the databases, as on SQL Server.
+            TestDatabase.Mariadb("", "CREATE USER IF NOT EXISTS 'mygrid_clerk'@'localhost' IDENTIFIED BY 'Clerk1'")
+            logon.RadioButton2.Checked = True
+            logon.UserName.Text = "mygrid_clerk"
+            logon.Password.Text = "Clerk1"
+            dropDown.Invoke(logon.Database, New Object() {EventArgs.Empty})
             Assert.Contains("myGrid Solution - Demo Application", logon.Database.Items.Cast(Of String))
             logon.Database.Text = TestDatabase.Name
             logon.RadioButton2.Checked = True
