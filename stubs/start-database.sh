@@ -1,7 +1,8 @@
 #!/usr/bin/env bash
 # SQL Server stand-in: start script. Starts the local MariaDB server, creates `master` with its
 # sysdatabases view, registers the ODBC data source "(local)" and creates and loads the database
-# "myGrid Solution - Demo Application" from database/schema.sql when it does not exist.
+# "myGrid Solution - Demo Application" from database/schema.sql when it does not exist. Sessions
+# read committed data, as SQL Server's do by default.
 # Safe to run again. Run as root (or as a user with sudo).
 set -euo pipefail
 
@@ -48,7 +49,7 @@ if ! odbcinst -q -d -n "$DRIVER" >/dev/null 2>&1; then
     rm -f "$TMP"
 fi
 TMP="$(mktemp)"
-printf '[%s]\nDescription=SQL Server stand-in (local MariaDB)\nDriver=%s\nSERVER=localhost\nSOCKET=%s\nDATABASE=master\nOPTION=2\n' \
+printf '[%s]\nDescription=SQL Server stand-in (local MariaDB)\nDriver=%s\nSERVER=localhost\nSOCKET=%s\nDATABASE=master\nOPTION=2\nINITSTMT=SET SESSION TRANSACTION ISOLATION LEVEL READ COMMITTED\n' \
     "$DSN" "$DRIVER" "$SOCKET" >"$TMP"
 $SUDO odbcinst -u -s -l -n "$DSN" >/dev/null 2>&1 || true
 $SUDO odbcinst -i -s -l -f "$TMP" >/dev/null

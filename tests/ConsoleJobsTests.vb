@@ -20,6 +20,12 @@ Public Class ConsoleJobsTests
         logic.myGridRun()
         Assert.Equal("SO43", logic._Out_LastAutoNumber)
 
+        ' Another process saves the counter while this one waits to: it counts on from theirs.
+        logic = New ConsoleApplicationBusinessLogicClass.GetLastNumberAtAutoNumberTable
+        logic._In_Code = "OrderHead"
+        Assert.True(TestDatabase.RunWhileChanged("UPDATE AutoNumber SET LastNo = 50", AddressOf logic.myGridRun))
+        Assert.Equal("SO51", logic._Out_LastAutoNumber)
+
         logic = New ConsoleApplicationBusinessLogicClass.GetLastNumberAtAutoNumberTable
         logic._In_Code = "NoSuchCode"
         Assert.Equal("Invalid AutoNumberCode", Assert.Throws(Of Exception)(Sub() logic.myGridRun()).Message)

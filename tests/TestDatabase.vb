@@ -48,6 +48,36 @@ Public Module TestDatabase
         End Using
     End Function
 
+    ''' <summary>
+    ''' Runs ParamAction on a thread of its own while another session changes rows by ParamSql, and
+    ''' commits that change only once ParamAction waits for those rows. False when ParamAction has
+    ''' not ended within ten seconds.
+    ''' </summary>
+    Public Function RunWhileChanged(ByVal ParamSql As String, ByVal ParamAction As Action) As Boolean
+        Using other As New OdbcConnection("DSN=(local);Database=" & Name)
+            other.Open()
+            Dim transaction As OdbcTransaction = other.BeginTransaction()
+            Call New OdbcCommand(ParamSql, other, transaction).ExecuteNonQuery()
+            Dim failure As Exception = Nothing
+            Dim worker As New Threading.Thread(Sub()
+                                                   Try
+                                                       ParamAction()
+                                                   Catch ex As Exception
+                                                       failure = ex
+                                                   End Try
+                                               End Sub)
+            worker.Start()
+            While worker.IsAlive AndAlso CLng(Scalar("SELECT COUNT(*) FROM information_schema.PROCESSLIST WHERE STATE = 'Updating'")) = 0
+                Threading.Thread.Sleep(20)
+            End While
+            transaction.Commit()
+            Dim ended As Boolean = worker.Join(10000)
+            If Not ended Then worker.Abort()
+            If failure IsNot Nothing Then Throw failure
+            Return ended
+        End Using
+    End Function
+
     Private Function RepoRoot() As String
         Dim folder As String = AppDomain.CurrentDomain.BaseDirectory
         While Not IO.File.Exists(IO.Path.Combine(folder, "database", "schema.sql"))

@@ -24,17 +24,19 @@ Public Class GetLastNumberAtAutoNumberTable
 
                 Dim logUpdate As Object
                 logUpdate = False
-                ' The loop repeats only on DBConcurrencyException; any other error is rethrown and
-                ' ends it.
+                ' The loop repeats only on DBConcurrencyException, after reading the row again; any
+                ' other error is rethrown and ends it.
                 While logUpdate = False
                     Try
                         logUpdate = True
-                        ' LastNo is read once before the loop, so every attempt writes the same
-                        ' value, e.g. 41 becomes 42.
+                        ' Each attempt writes one more than the LastNo last read, e.g. 41 becomes 42.
                         objDataRow.Item("LastNo") = intLastNum + 1
                         objAuto.UpdateDB(objDataRow)
                     Catch ex As System.Data.DBConcurrencyException
                         logUpdate = False
+                        objAuto.FindFirst(1)
+                        objDataRow = objAuto.myGrid_DataTable.Rows(0)
+                        intLastNum = CInt(objDataRow.Item("LastNo"))
                     Catch ex As Exception
                         Throw ex
                     End Try
