@@ -60,6 +60,9 @@ Public Class CardTests
             logon.Ok.PerformClick()
             Assert.Contains("Access denied", myWatcher.Messages.Last())
             Assert.Null(myGrid.Tables.GeneralModule.myGrid_DataConnection)
+            logon.Password.Text = "a;b"
+            logon.Ok.PerformClick()
+            Assert.Contains("initialization string", myWatcher.Messages.Last())
             logon.RadioButton1.Checked = True
             logon.Ok.PerformClick()
             Assert.Contains(TestDatabase.Name, myGrid.Tables.GeneralModule.myGrid_DataConnection.ConnectionString)
@@ -115,7 +118,7 @@ Public Class CardTests
         AddHandler card.TabControl1.myGridTextBoxButtonClicked, Sub(sender, e) columns.Add(e.myGrid_ColumnName)
         card.TotalQuantityOrdered.myGridButtonClick()
         Assert.Equal("TotalQuantityOrdered", columns.Single())
-        Assert.Equal(New String() {"P1|P1"}, myWatcher.Lookups.ToArray())
+        Assert.Equal(New String() {"SO1|SO2"}, myWatcher.Lookups.ToArray())
 
         card.TabControl1.myGridRecordCommand("New")
         card.TotalQuantityOrdered.myGridButtonClick()
@@ -187,6 +190,12 @@ Public Class CardTests
         TestDatabase.Mariadb(TestDatabase.Name, "INSERT INTO SecurityRole (ControlName, NoAccess) VALUES ('CurrencyCard', 1)")
         Assert.Null(myShell.Open("Currency"))
         Assert.Contains("no access", myWatcher.Messages.Last())
+
+        ' A login that may not read the roles is refused too.
+        TestDatabase.Mariadb("", "CREATE USER IF NOT EXISTS 'mygrid_clerk'@'localhost' IDENTIFIED BY 'Clerk1'; GRANT SELECT ON " & TestDatabase.Name & ".Currency TO 'mygrid_clerk'@'localhost'")
+        myGrid.Tables.GeneralModule.myGrid_DataConnection = New OdbcConnection("DSN=(local);Database=" & TestDatabase.Name & ";Uid=mygrid_clerk;Pwd=Clerk1")
+        Assert.Null(myShell.Open("Currency"))
+        Assert.Contains(myWatcher.Messages, Function(message) message.Contains("SELECT command denied"))
     End Sub
 
 End Class

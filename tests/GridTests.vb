@@ -129,6 +129,12 @@ Public Class GridTests
         TestDatabase.Mariadb(TestDatabase.Name, "UPDATE OrderHeader SET ShipmentDate = '2021-02-03 04:05:06', ShipmentTime = '2021-02-03 04:05:06' WHERE OrderCode = 'SO1'")
         card.TabControl1.myGridRecordCommand("First")
         Assert.Equal(New Date(2021, 2, 3).ToString("d") & " " & New Date(2021, 2, 3, 4, 5, 6).ToString("t"), card.ShipmentDate.Text & " " & card.ShipmentTime.Text)
+
+        ' Another user saves the counter while this one waits to: the number counts on from theirs.
+        Dim logic As New GetLastNumberAtAutoNumberTable
+        logic._In_Code = "OrderHead"
+        Assert.True(TestDatabase.RunWhileChanged("UPDATE AutoNumber SET LastNo = 50 WHERE AutoNumberCode = 'OrderHead'", AddressOf logic.myGridRun))
+        Assert.Equal("SO51", logic._Out_LastAutoNumber)
     End Sub
 
     <Fact>
@@ -168,6 +174,12 @@ Public Class GridTests
         card.DataGrid1.CurrentCell = New DataGridCell(1, 0)
         card.DataGrid1.myGridRecordCommand("Delete")
         Assert.Equal(1D, CDec(card.TabControl1.myGridRootTable.myGrid_CurrentRow("TotalInvoicedAmount")))
+
+        ' The line total stays read-only, and the product lookup answers to its own role.
+        Assert.True(card.DataGrid1.TableStyles(0).GridColumnStyles("SPTotalUnitPrice").ReadOnly)
+        TestDatabase.Mariadb(TestDatabase.Name, "INSERT INTO SecurityRole (ControlName, NoAccess) VALUES ('ProductLookupForm', 1)")
+        card.DataGrid1.myGridRaiseTextBoxButtonClicked("ProductCode")
+        Assert.Equal("You have no access to ProductLookupForm", myWatcher.Messages.Last())
     End Sub
 
     <Fact>

@@ -268,7 +268,7 @@ Public Class CustomerCard
     ''' column name. Any other column does nothing.
     ''' </summary>
     Private Sub TextBoxButtonClicked(ByVal sender As Object, ByVal e As myGrid.Controls.TextBoxButtonEventArgs)
-        ' Exceptions from any lookup are caught here and not passed on to the caller.
+        ' Exceptions from any lookup are shown here and not passed on to the caller.
         Try
             If e.myGrid_ColumnName = "SalesPersonCode" Then
                 Dim myTable As New SalesPerson
@@ -353,7 +353,7 @@ Public Class CustomerCard
             End If
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 

@@ -34,8 +34,8 @@ Public Class GetLastNumberAtAutoNumberTable
                 Dim myDataRowFound As DataRow = myAutoNumber.myGrid_DataTable.Rows(0)
 
 
-                ' The counter is incremented and saved. A DBConcurrencyException repeats the
-                ' save, and any other error stops the loop.
+                ' The counter is incremented and saved. A DBConcurrencyException reads the counter
+                ' again and repeats the save, and any other error stops the loop.
                 Dim myLastNo As Integer = CType(myDataRowFound("LastNo"), Integer)
                 Dim myUpdated As Object = False
                 Do
@@ -47,6 +47,9 @@ Public Class GetLastNumberAtAutoNumberTable
 
                     Catch ex As DBConcurrencyException
                         myUpdated = False
+                        myAutoNumber.FindFirst(1)
+                        myDataRowFound = myAutoNumber.myGrid_DataTable.Rows(0)
+                        myLastNo = CType(myDataRowFound("LastNo"), Integer)
 
                     Catch ex As System.Exception
                         Throw ex

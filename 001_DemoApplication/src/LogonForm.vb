@@ -134,7 +134,7 @@ Partial Public Class LogonForm
             MessageBox.Show(LocalException.Message)
 
             'Remove database connection
-            myGrid_DataConnection.Dispose()
+            If myGrid_DataConnection IsNot Nothing Then myGrid_DataConnection.Dispose()
             myGrid_DataConnection = Nothing
 
             Exit Sub
@@ -151,7 +151,7 @@ Partial Public Class LogonForm
             MessageBox.Show(LocalException.Message)
 
             'Remove database connection
-            myGrid_DataConnection.Dispose()
+            If myGrid_DataConnection IsNot Nothing Then myGrid_DataConnection.Dispose()
             myGrid_DataConnection = Nothing
 
             Exit Sub
@@ -184,7 +184,7 @@ Partial Public Class LogonForm
             MessageBox.Show(LocalException.Message)
 
             'Remove database connection
-            myGrid_DataConnection.Dispose()
+            If myGrid_DataConnection IsNot Nothing Then myGrid_DataConnection.Dispose()
             myGrid_DataConnection = Nothing
 
             Exit Sub

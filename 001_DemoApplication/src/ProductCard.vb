@@ -92,7 +92,7 @@ Public Class ProductCard
 
                 Dim myGridLookupForm As New myGrid.Controls.LookUpForm("OrderDetailLookupForm")
                 myGridLookupForm.myGridRootTable = myGridOrderDetail_DataTable
-                myGridLookupForm.myGridDisplayedColumnNameList = "ProductCode,ProductName"
+                myGridLookupForm.myGridDisplayedColumnNameList = "OrderCode,Quantity"
                 myGridLookupForm.myGridKeyColumnName = ""
                 ' The lookup form has its own NoAccess role, separate from the OrderDetail table
                 ' flags.

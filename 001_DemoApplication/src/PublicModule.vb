@@ -1,7 +1,8 @@
 Module PublicModule
     ''' <summary>
     ''' Returns the ParamFindWhat column of the first SecurityRole row for the control. With no row
-    ''' it returns "" for PasswordChar and False for anything else.
+    ''' it returns "" for PasswordChar and False for anything else. When the query fails it shows the
+    ''' error and returns True for anything but PasswordChar, so the restriction holds.
     ''' </summary>
     Public Function GetSecurityRole(ByVal ParamControlName As String, ByVal ParamFindWhat As String) As Object
         Try
@@ -27,6 +28,7 @@ Module PublicModule
         Catch ex As Exception
 
             MessageBox.Show(ex.Message)
+            If ParamFindWhat.ToUpper <> "PASSWORDCHAR" Then Return True
 
         End Try
 

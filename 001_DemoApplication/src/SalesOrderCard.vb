@@ -327,7 +327,7 @@ Public Class SalesOrderCard
             column5.Alignment = HorizontalAlignment.Right
             column5.myGridReadOnly = True
             column5.myGridFormat = "c"
-            column5.myGridReadOnly = GetSecurityRole("SPTotalUnitPrice", "ReadOnly")
+            column5.myGridReadOnly = column5.myGridReadOnly OrElse GetSecurityRole("SPTotalUnitPrice", "ReadOnly")
             column5.myGridPasswordChar = GetSecurityRole("SPTotalUnitPrice", "PasswordChar")
 
             ' The bool and combo columns use the standard ReadOnly property and take no
@@ -405,13 +405,13 @@ Public Class SalesOrderCard
                 Product.myGridNoInsert = GetSecurityRole("Product", "NoInsert")
                 Product.myGridNoUpdate = GetSecurityRole("Product", "NoUpdate")
                 Product.FindFirst(50)
-                Dim customerLookupForm As New LookUpForm("CustomerLookupForm")
+                Dim customerLookupForm As New LookUpForm("ProductLookupForm")
                 customerLookupForm.myGridRootTable = Product
                 ' The displayed list is comma-separated column names. The key column is one of
                 ' them.
                 customerLookupForm.myGridDisplayedColumnNameList = "ProductCode,ProductName"
                 customerLookupForm.myGridKeyColumnName = "ProductCode"
-                customerLookupForm.myGridNoAccess = GetSecurityRole("CustomerLookupForm", "NoAccess")
+                customerLookupForm.myGridNoAccess = GetSecurityRole("ProductLookupForm", "NoAccess")
                 ' The control or cell that raised the click is passed to the lookup form.
                 customerLookupForm.myGridShow(sender)
 
