@@ -405,15 +405,15 @@ Public Class SalesOrderCard
                 Product.myGridNoInsert = GetSecurityRole("Product", "NoInsert")
                 Product.myGridNoUpdate = GetSecurityRole("Product", "NoUpdate")
                 Product.FindFirst(50)
-                Dim customerLookupForm As New LookUpForm("ProductLookupForm")
-                customerLookupForm.myGridRootTable = Product
+                Dim productLookupForm As New LookUpForm("ProductLookupForm")
+                productLookupForm.myGridRootTable = Product
                 ' The displayed list is comma-separated column names. The key column is one of
                 ' them.
-                customerLookupForm.myGridDisplayedColumnNameList = "ProductCode,ProductName"
-                customerLookupForm.myGridKeyColumnName = "ProductCode"
-                customerLookupForm.myGridNoAccess = GetSecurityRole("ProductLookupForm", "NoAccess")
+                productLookupForm.myGridDisplayedColumnNameList = "ProductCode,ProductName"
+                productLookupForm.myGridKeyColumnName = "ProductCode"
+                productLookupForm.myGridNoAccess = GetSecurityRole("ProductLookupForm", "NoAccess")
                 ' The control or cell that raised the click is passed to the lookup form.
-                customerLookupForm.myGridShow(sender)
+                productLookupForm.myGridShow(sender)
 
             End If
         Catch ex As Exception
