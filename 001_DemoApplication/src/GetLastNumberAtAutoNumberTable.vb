@@ -37,7 +37,7 @@ Public Class GetLastNumberAtAutoNumberTable
                 ' The counter is incremented and saved. A DBConcurrencyException reads the counter
                 ' again and repeats the save, and any other error stops the loop.
                 Dim myLastNo As Integer = CType(myDataRowFound("LastNo"), Integer)
-                Dim myUpdated As Object = False
+                Dim myUpdated As Boolean = False
                 Do
 
                     Try
@@ -66,7 +66,7 @@ Public Class GetLastNumberAtAutoNumberTable
                 
                 ' Example: StartText "ORD", LastNo 41 then 42, EndText "-A" gives "ORD42-A".
                 ' There is no zero padding, so codes are not fixed width.
-                _Out_LastAutoNumber = CType((myDataRowFound.Item("StartText") + myDataRowFound.Item("LastNo").ToString + myDataRowFound.Item("EndText")), String)
+                _Out_LastAutoNumber = myDataRowFound.Item("StartText") + myDataRowFound.Item("LastNo").ToString + myDataRowFound.Item("EndText")
 
 
             Else

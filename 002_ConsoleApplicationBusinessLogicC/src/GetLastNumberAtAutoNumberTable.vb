@@ -22,7 +22,7 @@ Public Class GetLastNumberAtAutoNumberTable
                 Dim intLastNum As Integer
                 intLastNum = CInt(objDataRow.Item("LastNo"))
 
-                Dim logUpdate As Object
+                Dim logUpdate As Boolean
                 logUpdate = False
                 ' The loop repeats only on DBConcurrencyException, after reading the row again; any
                 ' other error is rethrown and ends it.
