@@ -10,7 +10,7 @@ Module PublicModule
             Dim myGridSecurityRole As New SecurityRole()
 
             myGridSecurityRole.SetFilter("FIX", "ControlName", ParamControlName)
-            myGridSecurityRole.FindFirst(1) 'Second Parameter RowCount must be ONE
+            myGridSecurityRole.FindFirst(1) 'RowCount must be ONE
             If ParamFindWhat.ToUpper = "PASSWORDCHAR" Then
                 If myGridSecurityRole.myGrid_DataTable.Rows.Count > 0 Then
                     Return myGridSecurityRole.myGrid_DataTable.Rows(0).Item(ParamFindWhat)

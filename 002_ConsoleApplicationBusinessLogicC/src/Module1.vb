@@ -4,7 +4,7 @@ Module Module1
 
     Sub Main()
         ' The connection is set on the shared module before any table object is created;
-        ' Integrated Security=SSPI signs in as the Windows account running the program.
+        ' with no user name, the account running the program signs in.
         myGrid.Tables.GeneralModule.myGrid_DataConnection = New OdbcConnection("DSN=(local);Database=myGrid Solution - Demo Application")
         Dim objGetLastNumberAtAutoNumberTable As New GetLastNumberAtAutoNumberTable
         ' The code must match an AutoNumberCode row, or the run throws "Invalid AutoNumberCode".
