@@ -16,7 +16,7 @@ SUDO=""
 if [ "$(id -u)" -ne 0 ]; then SUDO="sudo"; fi
 sql() { $SUDO mariadb --protocol=socket -uroot "$@"; }
 
-# (a) The server.
+# The server.
 if ! sql -e 'SELECT 1' >/dev/null 2>&1; then
     $SUDO install -d -o mysql -g mysql /run/mysqld
     if [ ! -d /var/lib/mysql/mysql ]; then
@@ -32,13 +32,13 @@ if ! sql -e 'SELECT 1' >/dev/null 2>&1; then
     sql -e 'SELECT 1' >/dev/null || { echo "MariaDB did not start" >&2; exit 1; }
 fi
 
-# (b) master: only the view that lists the databases, as SQL Server's sysdatabases does; like
+# master: only the view that lists the databases, as SQL Server's sysdatabases does; like
 # SQL Server's, every login may read it.
 sql -e "CREATE DATABASE IF NOT EXISTS master;
 CREATE OR REPLACE VIEW master.sysdatabases AS SELECT schema_name AS name FROM information_schema.schemata;
 GRANT SELECT ON master.* TO PUBLIC;"
 
-# (c) The ODBC driver and the system data source "(local)".
+# The ODBC driver and the system data source "(local)".
 DRIVER="MariaDB Unicode"
 if ! odbcinst -q -d -n "$DRIVER" >/dev/null 2>&1; then
     LIB="$(ls /usr/lib/*/odbc/libmaodbc.so 2>/dev/null | head -n 1)"
@@ -55,7 +55,7 @@ $SUDO odbcinst -u -s -l -n "$DSN" >/dev/null 2>&1 || true
 $SUDO odbcinst -i -s -l -f "$TMP" >/dev/null
 rm -f "$TMP"
 
-# (d) Accounts: root signs in through unix_socket; any other OS user gets one of its own.
+# Accounts: root signs in through unix_socket; any other OS user gets one of its own.
 for U in "$(id -un)" "${SUDO_USER:-}"; do
     if [ -n "$U" ] && [ "$U" != root ]; then
         sql -e "CREATE USER IF NOT EXISTS '$U'@'localhost' IDENTIFIED VIA unix_socket;
@@ -63,7 +63,7 @@ GRANT ALL PRIVILEGES ON *.* TO '$U'@'localhost';"
     fi
 done
 
-# (e) The demo database, created and loaded only when it does not exist.
+# The demo database, created and loaded only when it does not exist.
 if [ -z "$(sql -N -e "SELECT 1 FROM information_schema.schemata WHERE schema_name = '$DEMO_DB'")" ]; then
     sql -e "CREATE DATABASE \`$DEMO_DB\` CHARACTER SET utf8mb4"
     if ! sql "$DEMO_DB" <"$SCHEMA"; then
