@@ -28,7 +28,7 @@ Public Class RelationTests
         ParamDetail.myGridAggregateFields = fields2
         Dim relation As New myGrid.Tables.DataRelation(header, ParamDetail)
         relation.myGridSetColumnRelation("OrderCode", "OrderCode")
-        header.FindFirst(0)
+        header.FindFirst(myGrid.Tables.e_ReadTable.MasterTable)
         Return header
     End Function
 
@@ -39,7 +39,7 @@ Public Class RelationTests
         fields.myGridNonSP_SetAggregateField("TotalQuantityOrdered", "System.Int32", "SUM", "OrderDetail", "Quantity")
         fields.myGridNonSP_SetRelation("TotalQuantityOrdered", "FIELD", "ProductCode", "ProductCode")
         product.myGridAggregateFields = fields
-        product.FindFirst(0)
+        product.FindFirst(myGrid.Tables.e_ReadTable.MasterTable)
         Assert.Equal(8, CInt(product.myGrid_DataTable.Rows(0)("TotalQuantityOrdered")))
 
         Dim detail As OrderDetail = Nothing

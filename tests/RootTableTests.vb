@@ -99,19 +99,19 @@ Public Class RootTableTests
         AddAutoNumbers("A", "B", "C", "D")
         Dim table As New AutoNumber
         table.SetFilter("ONE", "AutoNumberCode", "C")
-        table.FindFirst(0)
+        table.FindFirst(myGrid.Tables.e_ReadTable.MasterTable)
         Assert.Equal("C", Codes(table, "AutoNumberCode"))
 
         table.SetFilter("ONE", "AutoNumberCode", ">='B'")
         table.SetFilter("TWO", "AutoNumberCode", "<> 'C'")
-        table.FindFirst(0)
+        table.FindFirst(myGrid.Tables.e_ReadTable.MasterTable)
         Assert.Equal("B,D", Codes(table, "AutoNumberCode"))
 
         table.ResetFilter("TWO")
-        table.FindFirst(0)
+        table.FindFirst(myGrid.Tables.e_ReadTable.MasterTable)
         Assert.Equal("B,C,D", Codes(table, "AutoNumberCode"))
         table.SetFilter("ONE", "AutoNumberCode", "LIKE 'A%'")
-        table.FindFirst(0)
+        table.FindFirst(myGrid.Tables.e_ReadTable.MasterTable)
         Assert.Equal("A", Codes(table, "AutoNumberCode"))
     End Sub
 
@@ -119,13 +119,13 @@ Public Class RootTableTests
     Public Sub ReadingOrderFollowsTheIndexColumn()
         AddAutoNumbers("B", "C", "A")
         Dim table As New AutoNumber
-        table.FindFirst(0)
+        table.FindFirst(myGrid.Tables.e_ReadTable.MasterTable)
         Assert.Equal("B,C,A", Codes(table, "AutoNumberCode"))
         table.SetCurrentIndexColumn("AutoNumberCode", "ASC")
         table.FindFirst(2)
         Assert.Equal("A,B", Codes(table, "AutoNumberCode"))
         table.SetCurrentIndexColumn("AutoNumberCode", "DESC")
-        table.FindFirst(0)
+        table.FindFirst(myGrid.Tables.e_ReadTable.MasterTable)
         Assert.Equal("C,B,A", Codes(table, "AutoNumberCode"))
         table.FindLast(2)
         Assert.Equal("B,A", Codes(table, "AutoNumberCode"))
